@@ -1,0 +1,49 @@
+Partial Class frmParent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnlAppBanner As System.Windows.Forms.Panel
+    Friend WithEvents pnlControls As System.Windows.Forms.Panel
+    Friend WithEvents pnlPaper As System.Windows.Forms.Panel
+    Friend WithEvents pnlReportControls As System.Windows.Forms.Panel
+    Friend WithEvents lblSAP As Label
+    Friend WithEvents pnlEntry As System.Windows.Forms.Panel
+    Friend WithEvents pnlOpening As System.Windows.Forms.Panel
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents imgLogo As System.Windows.Forms.PictureBox
+    Friend WithEvents imgExit As System.Windows.Forms.PictureBox
+    Friend WithEvents lblBusinessDisplayName As System.Windows.Forms.Label
+    Friend WithEvents imgEntry As System.Windows.Forms.PictureBox
+    Friend WithEvents imgReports As System.Windows.Forms.PictureBox
+    Friend WithEvents imgColours As System.Windows.Forms.PictureBox
+    Friend WithEvents imgList As System.Windows.Forms.PictureBox
+    Friend WithEvents lblReportTitle As System.Windows.Forms.Label
+    Friend WithEvents cboReportFrequency As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFXRate As System.Windows.Forms.TextBox
+    Friend WithEvents cboCurrencies As System.Windows.Forms.ComboBox
+    Friend WithEvents cboReports As ComboBox
+    Friend WithEvents tipimgReport As ToolTip
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents ToolStripStatusLabel1 As ToolStripStatusLabel
+    Friend WithEvents dtPicker As DateTimePicker
+    Friend WithEvents lblWhat As Label
+    Friend WithEvents lblWhich As Label
+    Friend WithEvents lblWhen As Label
+    Friend WithEvents lblBanner As Label
+    Friend WithEvents cboWhat As ComboBox
+    Friend WithEvents lblWhy As Label
+    Friend WithEvents lblWho As Label
+    Friend WithEvents lblHow As Label
+    Friend WithEvents lblHowMuch As Label
+    Friend WithEvents pnlWhich As Panel
+    Friend WithEvents optPersonal As RadioButton
+    Friend WithEvents optPeople As RadioButton
+    Friend WithEvents optSales As RadioButton
+    Friend WithEvents optFinance As RadioButton
+    Friend WithEvents optOperations As RadioButton
+    Friend WithEvents optAssets As RadioButton
+    Friend WithEvents txtExchRate As TextBox
+    Friend WithEvents lblExchRate As Label
+    Friend WithEvents cboCCY As ComboBox
+    Friend WithEvents lblCCY As Label
+    Friend WithEvents txtHowMuch As TextBox
+End Class
