@@ -8,7 +8,7 @@ Partial Public Class frmParent
     ''' <summary>
     ''' Create a Union of all the ranges and print them out
     ''' </summary>
-    Private Sub imgPrint_Click(sender As Object, e As EventArgs)
+    Private Sub imgPrint_Click(sender As Object, e As EventArgs) Handles imgPrint.Click
         Dim sFolderPath, sFileName As String
         Dim ReportNames As Excel.Names
 
@@ -93,7 +93,7 @@ Partial Public Class frmParent
     End Function
 
     '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''' INPUT AID '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-    Private Sub txtWhen_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtWhen_TextChanged(sender As Object, e As EventArgs) Handles txtWhen.TextChanged
         ' Partial or invalid dates leave the current colour in place, so the colour only changes
         ' once the text parses as a date.
         If Not IsDate(txtWhen.Text) Then Exit Sub
@@ -104,171 +104,171 @@ Partial Public Class frmParent
             txtWhen.BackColor = ColorTranslator.FromOle(Int(AppColour4))
     End Sub
 
-    Private Sub cboHow_Enter(sender As Object, e As EventArgs)
+    Private Sub cboHow_Enter(sender As Object, e As EventArgs) Handles cboHow.Enter
         ToolStripStatusLabel1.Text = "HOW the transaction money was received or paid"
         ' This only warns. Focus stays on the combo box and the amount is not cleared.
         If txtHowMuch.Text = "" Or Not IsNumeric(txtHowMuch.Text) Then MsgBox("Please enter a numerical value in the HowMuch box!", MsgBoxStyle.Critical, "SollaVex-SAApp")
     End Sub
 
-    Private Sub cboHow_MouseHover(sender As Object, e As EventArgs)
+    Private Sub cboHow_MouseHover(sender As Object, e As EventArgs) Handles cboHow.MouseHover
         ToolStripStatusLabel1.Text = "HOW the transaction money was received or paid"
     End Sub
 
-    Private Sub cboHow_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub cboHow_MouseLeave(sender As Object, e As EventArgs) Handles cboHow.MouseLeave
         ' Every MouseLeave clears the status bar, so a hint stays only while the pointer or focus
         ' is on its control.
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub cmdSaveEntry_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub cmdSaveEntry_MouseLeave(sender As Object, e As EventArgs) Handles cmdSaveEntry.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub cmdNext_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub cmdNext_MouseLeave(sender As Object, e As EventArgs) Handles cmdNext.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub cmdPrevious_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub cmdPrevious_MouseLeave(sender As Object, e As EventArgs) Handles cmdPrevious.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub imgSave_MouseHover(sender As Object, e As EventArgs)
+    Private Sub imgSave_MouseHover(sender As Object, e As EventArgs) Handles imgSave.MouseHover
         ToolStripStatusLabel1.Text = "Save current period's reports to PDF"
     End Sub
 
-    Private Sub imgSave_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub imgSave_MouseLeave(sender As Object, e As EventArgs) Handles imgSave.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub imgMail_MouseHover(sender As Object, e As EventArgs)
+    Private Sub imgMail_MouseHover(sender As Object, e As EventArgs) Handles imgMail.MouseHover
         ToolStripStatusLabel1.Text = "EMail current period's reports"
     End Sub
 
-    Private Sub imgMail_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub imgMail_MouseLeave(sender As Object, e As EventArgs) Handles imgMail.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtWhen_Enter(sender As Object, e As EventArgs)
+    Private Sub txtWhen_Enter(sender As Object, e As EventArgs) Handles txtWhen.Enter
         ToolStripStatusLabel1.Text = "WHEN (the date) the transaction was carried out"
     End Sub
 
-    Private Sub txtWhen_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtWhen_MouseHover(sender As Object, e As EventArgs) Handles txtWhen.MouseHover
         ToolStripStatusLabel1.Text = "WHEN (the date) the transaction was carried out"
     End Sub
 
-    Private Sub txtWhen_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtWhen_MouseLeave(sender As Object, e As EventArgs) Handles txtWhen.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtWho_Enter(sender As Object, e As EventArgs)
+    Private Sub txtWho_Enter(sender As Object, e As EventArgs) Handles txtWho.Enter
         ToolStripStatusLabel1.Text = "WHO was the other party (company or person) to the transaction"
     End Sub
 
-    Private Sub txtWho_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtWho_MouseHover(sender As Object, e As EventArgs) Handles txtWho.MouseHover
         ToolStripStatusLabel1.Text = "WHO was the other party (company or person) to the transaction"
     End Sub
 
-    Private Sub txtWho_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtWho_MouseLeave(sender As Object, e As EventArgs) Handles txtWho.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtWhy_Enter(sender As Object, e As EventArgs)
+    Private Sub txtWhy_Enter(sender As Object, e As EventArgs) Handles txtWhy.Enter
         ToolStripStatusLabel1.Text = "WHY - useful notes or description of the transaction"
     End Sub
 
-    Private Sub txtWhy_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtWhy_MouseHover(sender As Object, e As EventArgs) Handles txtWhy.MouseHover
         ToolStripStatusLabel1.Text = "WHY - useful notes or description of the transaction"
     End Sub
 
-    Private Sub txtWhy_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtWhy_MouseLeave(sender As Object, e As EventArgs) Handles txtWhy.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtHowMuch_Enter(sender As Object, e As EventArgs)
+    Private Sub txtHowMuch_Enter(sender As Object, e As EventArgs) Handles txtHowMuch.Enter
         ToolStripStatusLabel1.Text = "HOW MUCH was paid or received in the transaction"
     End Sub
 
-    Private Sub txtHowMuch_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtHowMuch_MouseHover(sender As Object, e As EventArgs) Handles txtHowMuch.MouseHover
         ToolStripStatusLabel1.Text = "HOW MUCH was paid or received in the transaction"
     End Sub
 
-    Private Sub txtHowMuch_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtHowMuch_MouseLeave(sender As Object, e As EventArgs) Handles txtHowMuch.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtFXRate_Enter(sender As Object, e As EventArgs)
+    Private Sub txtFXRate_Enter(sender As Object, e As EventArgs) Handles txtFXRate.Enter
         ToolStripStatusLabel1.Text = "Enter the exchange rate for the selected currency"
     End Sub
 
-    Private Sub txtFXRate_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtFXRate_MouseHover(sender As Object, e As EventArgs) Handles txtFXRate.MouseHover
         ToolStripStatusLabel1.Text = "Enter the exchange rate for the selected currency"
     End Sub
 
-    Private Sub txtFXRate_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtFXRate_MouseLeave(sender As Object, e As EventArgs) Handles txtFXRate.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtExchRate_Enter(sender As Object, e As EventArgs)
+    Private Sub txtExchRate_Enter(sender As Object, e As EventArgs) Handles txtExchRate.Enter
         ToolStripStatusLabel1.Text = "Enter the exchange rate for the selected currency"
     End Sub
 
-    Private Sub txtExchRate_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtExchRate_MouseHover(sender As Object, e As EventArgs) Handles txtExchRate.MouseHover
         ToolStripStatusLabel1.Text = "Enter the exchange rate for the selected currency"
     End Sub
 
-    Private Sub txtExchRate_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtExchRate_MouseLeave(sender As Object, e As EventArgs) Handles txtExchRate.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub optSales_MouseHover(sender As Object, e As EventArgs)
+    Private Sub optSales_MouseHover(sender As Object, e As EventArgs) Handles optSales.MouseHover
         ToolStripStatusLabel1.Text = "Select SALES option for sales, revenues or other incoming monies "
     End Sub
 
-    Private Sub optSales_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub optSales_MouseLeave(sender As Object, e As EventArgs) Handles optSales.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub optPersonal_MouseHover(sender As Object, e As EventArgs)
+    Private Sub optPersonal_MouseHover(sender As Object, e As EventArgs) Handles optPersonal.MouseHover
         ToolStripStatusLabel1.Text = "Select PERSONAL option for activities relating to you as the business owner(s)"
     End Sub
 
-    Private Sub optPersonal_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub optPersonal_MouseLeave(sender As Object, e As EventArgs) Handles optPersonal.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub optPeople_MouseHover(sender As Object, e As EventArgs)
+    Private Sub optPeople_MouseHover(sender As Object, e As EventArgs) Handles optPeople.MouseHover
         ToolStripStatusLabel1.Text = "Select PEOPLE option for expenses relating to your workers"
     End Sub
 
-    Private Sub optPeople_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub optPeople_MouseLeave(sender As Object, e As EventArgs) Handles optPeople.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub optOperations_MouseHover(sender As Object, e As EventArgs)
+    Private Sub optOperations_MouseHover(sender As Object, e As EventArgs) Handles optOperations.MouseHover
         ToolStripStatusLabel1.Text = "OPERATIONS option for operational activities like rent, repairs, etc"
     End Sub
 
-    Private Sub optOperations_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub optOperations_MouseLeave(sender As Object, e As EventArgs) Handles optOperations.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub optFinance_MouseHover(sender As Object, e As EventArgs)
+    Private Sub optFinance_MouseHover(sender As Object, e As EventArgs) Handles optFinance.MouseHover
         ToolStripStatusLabel1.Text = "FINANCE option for activities like loans, capital, debtors and creditors"
     End Sub
 
-    Private Sub optFinance_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub optFinance_MouseLeave(sender As Object, e As EventArgs) Handles optFinance.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub optAssets_MouseHover(sender As Object, e As EventArgs)
+    Private Sub optAssets_MouseHover(sender As Object, e As EventArgs) Handles optAssets.MouseHover
         ToolStripStatusLabel1.Text = "ASSETS option for longer term assets like equipment, motor vehicles, etc"
     End Sub
 
-    Private Sub optAssets_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub optAssets_MouseLeave(sender As Object, e As EventArgs) Handles optAssets.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub imgLogo_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub imgLogo_DoubleClick(sender As Object, e As EventArgs) Handles imgLogo.DoubleClick
         ' The SetUp screen cannot be opened while the opening panel is showing.
         If pnlOpening.Visible Then Exit Sub
 
@@ -277,59 +277,59 @@ Partial Public Class frmParent
         f.Show()
     End Sub
 
-    Private Sub imgLogo_MouseHover(sender As Object, e As EventArgs)
+    Private Sub imgLogo_MouseHover(sender As Object, e As EventArgs) Handles imgLogo.MouseHover
         ToolStripStatusLabel1.Text = "Double click on the SollaVex-SAApp logo to show the SetUp screen"
     End Sub
 
-    Private Sub imgLogo_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub imgLogo_MouseLeave(sender As Object, e As EventArgs) Handles imgLogo.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtUserName_Enter(sender As Object, e As EventArgs)
+    Private Sub txtUserName_Enter(sender As Object, e As EventArgs) Handles txtUserName.Enter
         ' The hint depends on whether default users are active, so it is recomputed on each entry
         ' rather than stored.
         If UsingDefaultUsers() Then ToolStripStatusLabel1.Text = "Please enter the default user name - any number from 1 to 3" _
             Else ToolStripStatusLabel1.Text = "Please enter your user name "
     End Sub
 
-    Private Sub txtUserName_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtUserName_MouseHover(sender As Object, e As EventArgs) Handles txtUserName.MouseHover
         If UsingDefaultUsers() Then ToolStripStatusLabel1.Text = "Please enter the default user name - any number from 1 to 3" _
             Else ToolStripStatusLabel1.Text = "Please enter your user name "
     End Sub
 
-    Private Sub txtUserName_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtUserName_MouseLeave(sender As Object, e As EventArgs) Handles txtUserName.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub txtPassword_Enter(sender As Object, e As EventArgs)
+    Private Sub txtPassword_Enter(sender As Object, e As EventArgs) Handles txtPassword.Enter
         If UsingDefaultUsers() Then ToolStripStatusLabel1.Text = "Please enter the default user password - same as the user name." _
             Else ToolStripStatusLabel1.Text = "Please enter your user password "
     End Sub
 
-    Private Sub txtPassword_MouseHover(sender As Object, e As EventArgs)
+    Private Sub txtPassword_MouseHover(sender As Object, e As EventArgs) Handles txtPassword.MouseHover
         If UsingDefaultUsers() Then ToolStripStatusLabel1.Text = "Please enter the default user password - same as the user name." _
             Else ToolStripStatusLabel1.Text = "Please enter your user password "
     End Sub
 
-    Private Sub txtPassword_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub txtPassword_MouseLeave(sender As Object, e As EventArgs) Handles txtPassword.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub imgPrint_MouseHover(sender As Object, e As EventArgs)
+    Private Sub imgPrint_MouseHover(sender As Object, e As EventArgs) Handles imgPrint.MouseHover
         ToolStripStatusLabel1.Text = "Print current period's reports "
     End Sub
 
-    Private Sub imgPrint_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub imgPrint_MouseLeave(sender As Object, e As EventArgs) Handles imgPrint.MouseLeave
         ToolStripStatusLabel1.Text = ""
     End Sub
 
-    Private Sub lblBusinessDisplayName_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lblBusinessDisplayName_DoubleClick(sender As Object, e As EventArgs) Handles lblBusinessDisplayName.DoubleClick
         ' The flag must flip before ManageColours runs, so the recolouring uses the new setting.
         blBackShift = Not blBackShift 'toggle it
         ManageColours()
     End Sub
 
-    Private Sub txtWhen_Validated(sender As Object, e As EventArgs)
+    Private Sub txtWhen_Validated(sender As Object, e As EventArgs) Handles txtWhen.Validated
 
     End Sub
 

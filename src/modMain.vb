@@ -31,6 +31,11 @@ Module modMain
         <STAThread()>
         Public Shared Sub Main()
             Dim vbaFormChoice As Windows.Forms.Form
+            Dim splash As New frmSimplifySplashScreen
+
+            ' The splash screen shows while the main form connects to the workbook.
+            splash.Show()
+            Windows.Forms.Application.DoEvents()
 
             Select Case "SollaVex"
                 Case "SollaVex"
@@ -38,6 +43,7 @@ Module modMain
                 Case Else
             End Select
 
+            splash.Close()
             vbaFormChoice.ShowDialog()
         End Sub
     End Class
