@@ -37,6 +37,10 @@ Public Module Driver
         Application.DoEvents()
     End Sub
 
+    Public Function Items(f As Form, name As String) As List(Of String)
+        Return Ctl(Of ComboBox)(f, name).Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList()
+    End Function
+
     Public Sub Click(f As Form, name As String)
         Raise(Ctl(Of Control)(f, name), "Click")
     End Sub

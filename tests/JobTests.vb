@@ -72,4 +72,109 @@ Public Class JobTests
         Assert.Equal({200.0, 700000.0, 200001.0, 70.0, 20.0}, {rent(4), rent(8), rent(9), rent(11), rent(12)})
         Assert.Null(Journal(book, 3, 1))
     End Sub
+
+    <Fact>
+    Public Sub Job05_OpeningBalanceIsOneSidedAtInitialisationDate()
+        Dim f = Start()
+        LogIn(f, "1", "1")
+        Key(f, "txtWhen", Keys.ShiftKey)
+        Ctl(Of RadioButton)(f, "optFinance").Checked = True
+        Assert.False(Ctl(Of ComboBox)(f, "cboHow").Enabled)
+        Type(f, "cboWhat", "Opening Capital")
+        Type(f, "txtHowMuch", "1000")
+        Click(f, "cmdSaveEntry")
+        Click(f, "imgExit")
+        Dim book = Saved()
+        Assert.Equal(book.Names.Item("InitialisationDate").RefersToRange.Value, Journal(book, 1, 1))
+        Assert.Equal({1000.0, "iFinance", Nothing, 400000.0, Nothing, 40.0}, {4, 5, 8, 9, 11, 12}.Select(Function(c) Journal(book, 1, c)))
+    End Sub
+
+    <Fact>
+    Public Sub Job06_ForeignCurrencyEntryStoresAmountTimesRate()
+        Dim f = Start()
+        LogIn(f, "1", "1")
+        Ctl(Of RadioButton)(f, "optFinance").Checked = True
+        Type(f, "cboWhat", "fx USD Loan")
+        Assert.True(Ctl(Of ComboBox)(f, "cboCCY").Visible)
+        Assert.True(Ctl(Of TextBox)(f, "txtExchRate").Visible)
+        Type(f, "cboCCY", "USD")
+        Type(f, "txtExchRate", "1500")
+        Type(f, "txtHowMuch", "10")
+        Type(f, "cboHow", "Cash")
+        Click(f, "cmdSaveEntry")
+        Click(f, "imgExit")
+        Dim book = Saved()
+        Assert.Equal({15000.0, 210000.0, 320000.0}, {4, 8, 9}.Select(Function(c) Journal(book, 1, c)))
+    End Sub
+
+    <Fact>
+    Public Sub Job07_SubAccountsAreAddedUsedAndRemoved()
+        Dim f = Start()
+        LogIn(f, "1", "1")
+        Ctl(Of RadioButton)(f, "optAssets").Checked = True
+        Type(f, "cboWhat", "Equipment")
+        Answer("Laptop", "")
+        Key(f, "cboWhat", Keys.Insert)
+        Assert.Contains("Laptop", Items(f, "cboWhat"))
+        Type(f, "cboWhat", "Equipment")
+        Answer("Laptop", "", "")
+        Key(f, "cboWhat", Keys.Insert)
+        Assert.Contains(Dialogs, Function(d) d.Contains("already in use"))
+        Type(f, "cboWhat", "Laptop")
+        Type(f, "txtHowMuch", "900")
+        Type(f, "cboHow", "Cash")
+        Click(f, "cmdSaveEntry")
+        Ctl(Of RadioButton)(f, "optAssets").Checked = True
+        Type(f, "cboWhat", "Equipment")
+        Answer("")
+        Key(f, "cboWhat", Keys.Delete)
+        Assert.Contains(Dialogs, Function(d) d.Contains("cannot delete a Base Account"))
+        Type(f, "cboWhat", "Laptop")
+        Answer("")
+        Key(f, "cboWhat", Keys.Delete)
+        Assert.DoesNotContain("Laptop", Items(f, "cboWhat"))
+        Click(f, "imgExit")
+        Dim book = Saved()
+        Assert.Equal(120001.0, Journal(book, 1, 8))
+        Dim equipment = book.Names.Item("xx_ACCOUNT_NAME").RefersToRange.Find("Equipment", LookAt:=1)
+        Assert.Null(equipment.Cells(1, 3).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Job08_ClearEntryEmptiesTheFields()
+        Dim f = Start()
+        LogIn(f, "1", "1")
+        Ctl(Of RadioButton)(f, "optSales").Checked = True
+        Type(f, "cboWhat", "Sales")
+        Type(f, "txtHowMuch", "5")
+        Type(f, "txtWho", "Ada")
+        Click(f, "cmdClearEntry")
+        Assert.Equal({"", "", ""}, {"cboWhat", "txtHowMuch", "txtWho"}.Select(Function(n) Ctl(Of Control)(f, n).Text))
+        Assert.False(Ctl(Of RadioButton)(f, "optSales").Checked)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Job09_ListShowsTheEntitysEntriesAndSortsOnAColumn()
+        Dim f = Start()
+        LogIn(f, "1", "1")
+        For Each amount In {"30", "20"}
+            Ctl(Of RadioButton)(f, "optSales").Checked = True
+            Type(f, "cboWhat", "Sales")
+            Type(f, "txtHowMuch", amount)
+            Type(f, "cboHow", "Cash")
+            Click(f, "cmdSaveEntry")
+        Next
+        Click(f, "imgList")
+        Dim list = Ctl(Of ListView)(f, "lvwPaper")
+        Assert.Equal(2, list.Items.Count)
+        Assert.Equal({"No.", "Date", "Why", "Who", "Amount"}, list.Columns.Cast(Of ColumnHeader)().Take(5).Select(Function(c) c.Text))
+        Raise(list, "ColumnClick", New ColumnClickEventArgs(4))
+        Assert.Equal("> Amount", list.Columns(4).Text)
+        Assert.Equal({"20.00", "30.00"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(4).Text))
+        Raise(list, "ColumnClick", New ColumnClickEventArgs(4))
+        Assert.Equal("< Amount", list.Columns(4).Text)
+        Assert.Equal("Transactions Listing", Ctl(Of Label)(f, "lblReportTitle").Text)
+        f.Close()
+    End Sub
 End Class
