@@ -315,14 +315,15 @@ Public Module Maker
             L("P", "Return on assets", ratio("D" & q(14), "D" & r(11)), Nothing, "Net profit / total assets")}
         Report("FINANCIALRATIOS", "Financial Ratios", {"Ratio", "Value", "", "Notes"}, fr)
 
-        ' Fixed assets: opening, additions, disposals and closing balance of each; an ID of 0 drops the row.
+        ' Fixed assets: opening, additions, disposals and closing balance of each; an ID of 0 drops the
+        ' row, and the totals row, whose ID column counts the assets shown, goes with the last of them.
         Dim faFirst = nextRow + 2
         Dim fa As New List(Of Object())
         For Each id In {100000, 110000, 120000, 130000}
             fa.Add(L("D", "=IF(AND(ROUND(" & Bal(id, "I") & ",2)=0,ROUND(" & Bal(id, "C") & "-" & Bal(id, "E") & ",2)=0,ROUND(" & Bal(id) & ",2)=0),0," & id & ")",
                     "=enddate", "=" & Bal(id, "B"), "=" & Bal(id, "I"), "=" & Bal(id, "C") & "-" & Bal(id, "E"), "=" & Bal(id, "D") & "-" & Bal(id, "F"), "=" & Bal(id)))
         Next
-        fa.Add(L("T", "Total", Nothing, "All fixed assets").Concat({"E", "F", "G", "H"}.Select(Function(c) CObj("=SUM(" & c & faFirst & ":" & c & faFirst + 3 & ")"))).ToArray())
+        fa.Add(L("T", "=COUNTIF(B" & faFirst & ":B" & faFirst + 3 & ","">0"")", Nothing, "All fixed assets").Concat({"E", "F", "G", "H"}.Select(Function(c) CObj("=SUM(" & c & faFirst & ":" & c & faFirst + 3 & ")"))).ToArray())
         Report("FIXEDASSETSSUMMARY", "Fixed Assets Summary", {"ID", "As at", "Asset", "Opening", "Additions", "Disposals", "Closing"}, fa)
 
         ' Inventory tracker for WhichInventory (a base account takes its sub-accounts with it).
