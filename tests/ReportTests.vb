@@ -130,4 +130,55 @@ Public Class ReportTests
         Click(f, "imgExit")
         Assert.Equal(1600.0, Saved().Names.Item("FXRateGBP").RefersToRange.Value)
     End Sub
+
+    Private Shared Function Files(folder As String, pattern As String) As String()
+        Return If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, pattern), {})
+    End Function
+
+    <Fact>
+    Public Sub Job15_SaveWritesThePrintableReportsAsPdfOnTheDesktop()
+        Dim f = WithEntries()
+        Dim desktop = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
+        Dim before = Files(desktop, "SollaVex-SAApp Reports*.pdf")
+        Click(f, "imgReports")
+        Click(f, "imgSave")
+        Assert.Equal(before, Files(desktop, "SollaVex-SAApp Reports*.pdf"))
+        Show(f, "Year", "Balance Sheet")
+        Click(f, "imgSave")
+        Dim pdf = IO.File.ReadAllText(Files(desktop, "SollaVex-SAApp Reports*.pdf").Except(before).Single())
+        Assert.StartsWith("%PDF", pdf)
+        Assert.Contains("(Sample Business Enterprises - Balance Sheet", pdf)
+        Assert.Contains("Net Profit   300.00", pdf)
+        Assert.Contains("Bank Reconciliation", pdf)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Job16_MailSendsThePdfToTheAddressGiven()
+        Dim f = WithEntries()
+        Outlook.Application.OutboxFolder = IO.Path.Combine(IO.Path.GetTempPath(), "outbox-" & Guid.NewGuid().ToString("N"))
+        Show(f, "Month", "Profit & Loss")
+        Answer("")
+        Click(f, "imgMail")
+        Assert.False(IO.Directory.Exists(Outlook.Application.OutboxFolder))
+        Answer("boss@firm.test", "Monthly figures", "Please see the attached reports")
+        Click(f, "imgMail")
+        Dim mail = IO.File.ReadAllText(IO.Directory.GetFiles(Outlook.Application.OutboxFolder, "*.eml").Single())
+        Assert.Contains("To: boss@firm.test", mail)
+        Assert.Contains("Subject: Monthly figures", mail)
+        Assert.Contains("Please see the attached reports", mail)
+        Assert.Matches("filename=""?SollaVex-SAApp Reports\d{6}\.pdf", mail)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub Job17_PrintSendsTheReportBlocksToThePrinter()
+        Dim f = WithEntries()
+        Excel.Application.PrintFolder = IO.Path.Combine(IO.Path.GetTempPath(), "printer-" & Guid.NewGuid().ToString("N"))
+        Show(f, "Year", "Cash Flow")
+        Click(f, "imgPrint")
+        Dim pdf = IO.File.ReadAllText(IO.Directory.GetFiles(Excel.Application.PrintFolder, "*.pdf").Single())
+        Assert.Contains("Closing cash and bank   1,300.00", pdf)
+        f.Close()
+    End Sub
 End Class

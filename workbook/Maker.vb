@@ -6,7 +6,7 @@ Imports NPOI.XSSF.UserModel
 
 Public Module Maker
     Private book As XSSFWorkbook
-    Private dateStyle As ICellStyle
+    Private dateStyle, amountStyle, percentStyle As ICellStyle
     Private balanceRow As New Dictionary(Of Integer, Integer)
 
     ' Chart of accounts: flag ("R" credits the account), name, ID, sample sub-accounts.
@@ -44,6 +44,10 @@ Public Module Maker
         balanceRow.Clear()
         dateStyle = book.CreateCellStyle()
         dateStyle.DataFormat = book.CreateDataFormat().GetFormat("d-mmm-yyyy")
+        amountStyle = book.CreateCellStyle()
+        amountStyle.DataFormat = book.CreateDataFormat().GetFormat("#,##0.00")
+        percentStyle = book.CreateCellStyle()
+        percentStyle.DataFormat = book.CreateDataFormat().GetFormat("0.00%")
         WriteInputs()
         WriteAccounts()
         WriteJournal()
@@ -223,7 +227,11 @@ Public Module Maker
             Put(s, "A" & first + i, rows(i)(0))
             For k = 1 To rows(i).Length - 1
                 Dim c = Put(s, CellReference.ConvertNumToColString(k) & first + i, rows(i)(k))
-                If TypeOf rows(i)(k) Is String AndAlso CStr(rows(i)(k)) Like "=*date" Then c.CellStyle = dateStyle
+                If TypeOf rows(i)(k) Is String AndAlso CStr(rows(i)(k)) Like "=*date" Then
+                    c.CellStyle = dateStyle
+                ElseIf k > 1 AndAlso c.CellType = CellType.Formula Then
+                    c.CellStyle = If(Equals(rows(i)(0), "P"), percentStyle, amountStyle)
+                End If
             Next
         Next
         Dim lastCol = CellReference.ConvertNumToColString(heads.Length)
