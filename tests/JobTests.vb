@@ -7,14 +7,33 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub Job01_StartShowsLoginPanelInSavedPaletteWithBusinessName()
-        Dim f = Start()
-        Assert.True(Ctl(Of Panel)(f, "pnlOpening").Visible)
-        Assert.False(Ctl(Of Panel)(f, "pnlEntry").Visible)
-        Assert.Equal("Sample Business Enterprises", Ctl(Of Label)(f, "lblBusinessDisplayName").Text)
-        Assert.Equal(Color.FromArgb(&H1F, &H4E, &H79).ToArgb(), Ctl(Of Label)(f, "lblBusinessDisplayName").BackColor.ToArgb())
-        f.Close()
+    Public Sub Job01_StartShowsSplashThenLoginPanelInSavedPaletteWithBusinessName()
+        MakeWorkbook.Maker.Write(WorkbookPath)
+        Dim seen As New List(Of String)
+        Dim watch As New Timer With {.Interval = 1}
+        AddHandler watch.Tick,
+            Sub()
+                For Each s In Application.OpenForms.OfType(Of frmSimplifySplashScreen)()
+                    seen.Add(Ctl(Of Label)(s, "Version").Text & " " & Ctl(Of Label)(s, "Copyright").Text)
+                Next
+                Dim m = Application.OpenForms.OfType(Of frmParent)().FirstOrDefault()
+                If m Is Nothing OrElse Not m.Visible Then Return
+                watch.Stop()
+                seen.Add(Ctl(Of Panel)(m, "pnlOpening").Visible & " " & Ctl(Of Label)(m, "lblBusinessDisplayName").Text & " " & Hex(Banner(m)))
+                Click(m, "cmdCancel")
+            End Sub
+        watch.Start()
+        Threading.Thread.Sleep(10)
+        GetType(frmParent).Assembly.GetType("simplifYApp.modMain+myStartupClass").GetMethod("Main").Invoke(Nothing, Nothing)
+        ' The splash shows the entry assembly's version: here the test exe's.
+        Dim v = Reflection.Assembly.GetEntryAssembly().GetName().Version
+        Assert.StartsWith(String.Format("Version {0}.{1:00}", v.Major, v.Minor), seen.First())
+        Assert.Equal("True Sample Business Enterprises 1F4E79", seen.Last())
     End Sub
+
+    Private Shared Function Banner(f As Form) As Integer
+        Return Ctl(Of Label)(f, "lblBusinessDisplayName").BackColor.ToArgb() And &HFFFFFF
+    End Function
 
     <Fact>
     Public Sub Job02_LogInOpensEntryScreenAndIsLogged()
