@@ -375,8 +375,8 @@ Friend Class ListViewComparer
             ' Numbers are tried before dates, so values that pass both checks sort by number. If
             ' only one side is numeric or a date, both sides are compared as plain text.
             If IsNumeric(string_x) And IsNumeric(string_y) Then
-                Dim x_dbl As Double = Val(string_x)
-                Dim y_dbl As Double = Val(string_y)
+                Dim x_dbl As Double = CDbl(string_x)
+                Dim y_dbl As Double = CDbl(string_y)
                 Return x_dbl.CompareTo(y_dbl)
             ElseIf IsDate(string_x) And IsDate(string_y) Then
                 Dim date_x As DateTime = DateTime.Parse(string_x)
@@ -388,8 +388,8 @@ Friend Class ListViewComparer
         Else
             ' Return the inverse of the ascending comparison result.
             If IsNumeric(string_x) And IsNumeric(string_y) Then
-                Dim x_dbl As Double = Val(string_y)
-                Dim y_dbl As Double = Val(string_x)
+                Dim x_dbl As Double = CDbl(string_y)
+                Dim y_dbl As Double = CDbl(string_x)
                 Return x_dbl.CompareTo(y_dbl)
             ElseIf IsDate(string_x) And IsDate(string_y) Then
                 Dim date_x As DateTime = DateTime.Parse(string_y)

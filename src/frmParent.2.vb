@@ -47,7 +47,7 @@ Partial Public Class frmParent
         txtWhy.Clear()
         txtWho.Clear()
         txtHowMuch.Clear()
-        txtExchRate.Clear()
+        txtExchRate.Text = "1.000"
         ' Index -1 leaves the combo with no selection, not the first item.
         cboWhat.SelectedIndex = -1
         cboHow.SelectedIndex = -1

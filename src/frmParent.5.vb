@@ -500,11 +500,11 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub cboWhat_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles cboWhat.KeyDown
-        AddRemoveSubAccount(True, e.KeyCode = Keys.Insert)
+        If e.KeyCode = Keys.Insert Or e.KeyCode = Keys.Delete Then AddRemoveSubAccount(True, e.KeyCode = Keys.Insert)
     End Sub
 
     Private Sub cboHow_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles cboHow.KeyDown
-        AddRemoveSubAccount(False, e.KeyCode = Keys.Insert)
+        If e.KeyCode = Keys.Insert Or e.KeyCode = Keys.Delete Then AddRemoveSubAccount(False, e.KeyCode = Keys.Insert)
     End Sub
 
 

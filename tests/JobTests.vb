@@ -10,12 +10,9 @@ Public Class JobTests
     Public Sub Job01_StartShowsSplashThenLoginPanelInSavedPaletteWithBusinessName()
         MakeWorkbook.Maker.Write(WorkbookPath)
         Dim seen As New List(Of String)
-        Dim watch As New Timer With {.Interval = 1}
+        Dim watch As New Timer With {.Interval = 20}
         AddHandler watch.Tick,
             Sub()
-                For Each s In Application.OpenForms.OfType(Of frmSimplifySplashScreen)()
-                    seen.Add(Ctl(Of Label)(s, "Version").Text & " " & Ctl(Of Label)(s, "Copyright").Text)
-                Next
                 Dim m = Application.OpenForms.OfType(Of frmParent)().FirstOrDefault()
                 If m Is Nothing OrElse Not m.Visible Then Return
                 watch.Stop()
@@ -23,8 +20,10 @@ Public Class JobTests
                 Click(m, "cmdCancel")
             End Sub
         watch.Start()
-        Threading.Thread.Sleep(10)
+        Dim splash As New SplashWatch(seen)
+        Application.AddMessageFilter(splash)
         GetType(frmParent).Assembly.GetType("simplifYApp.modMain+myStartupClass").GetMethod("Main").Invoke(Nothing, Nothing)
+        Application.RemoveMessageFilter(splash)
         ' The splash shows the entry assembly's version: here the test exe's.
         Dim v = Reflection.Assembly.GetEntryAssembly().GetName().Version
         Assert.StartsWith(String.Format("Version {0}.{1:00}", v.Major, v.Minor), seen.First())
@@ -170,7 +169,10 @@ Public Class JobTests
         Click(f, "cmdClearEntry")
         Assert.Equal({"", "", ""}, {"cboWhat", "txtHowMuch", "txtWho"}.Select(Function(n) Ctl(Of Control)(f, n).Text))
         Assert.False(Ctl(Of RadioButton)(f, "optSales").Checked)
-        f.Close()
+        ReportTests.Enter(f, "optSales", "Sales", "5", "Cash")
+        Assert.Empty(Dialogs)
+        Click(f, "imgExit")
+        Assert.Equal(5.0, Journal(Saved(), 1, 4))
     End Sub
 
     <Fact>
@@ -196,4 +198,19 @@ Public Class JobTests
         Assert.Equal("Transactions Listing", Ctl(Of Label)(f, "lblReportTitle").Text)
         f.Close()
     End Sub
+End Class
+
+''' <summary>Notes the splash screen's texts whenever a message is processed while it is open.</summary>
+Friend Class SplashWatch
+    Implements IMessageFilter
+    Private ReadOnly seen As List(Of String)
+    Sub New(log As List(Of String))
+        seen = log
+    End Sub
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        For Each s In Application.OpenForms.OfType(Of frmSimplifySplashScreen)()
+            seen.Add(Ctl(Of Label)(s, "Version").Text & " " & Ctl(Of Label)(s, "Copyright").Text)
+        Next
+        Return False
+    End Function
 End Class

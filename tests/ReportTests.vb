@@ -124,11 +124,14 @@ Public Class ReportTests
         Enter(f, "optFinance", "fx USD Loan", "10", "Cash")
         Show(f, "Year", "Balance Sheet")
         Assert.True(Ctl(Of ComboBox)(f, "cboCurrencies").Visible)
+        Ctl(Of ComboBox)(f, "cboCurrencies").SelectedItem = "USD"
+        Type(f, "txtFXRate", "abc")
+        Raise(Ctl(Of TextBox)(f, "txtFXRate"), "Leave")
         Ctl(Of ComboBox)(f, "cboCurrencies").SelectedItem = "GBP"
         Type(f, "txtFXRate", "1600")
         Raise(Ctl(Of TextBox)(f, "txtFXRate"), "Leave")
         Click(f, "imgExit")
-        Assert.Equal(1600.0, Saved().Names.Item("FXRateGBP").RefersToRange.Value)
+        Assert.Equal({1600.0, 1.0}, {"FXRateGBP", "FXRateUSD"}.Select(Function(n) Saved().Names.Item(n).RefersToRange.Value))
     End Sub
 
     Private Shared Function Files(folder As String, pattern As String) As String()
