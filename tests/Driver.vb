@@ -37,6 +37,11 @@ Public Module Driver
         Application.DoEvents()
     End Sub
 
+    ''' <summary>The banner's colour as RGB.</summary>
+    Public Function Banner(f As Form) As Integer
+        Return Ctl(Of Label)(f, "lblBusinessDisplayName").BackColor.ToArgb() And &HFFFFFF
+    End Function
+
     Public Function Items(f As Form, name As String) As List(Of String)
         Return Ctl(Of ComboBox)(f, name).Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToList()
     End Function

@@ -30,10 +30,6 @@ Public Class JobTests
         Assert.Equal("True Sample Business Enterprises 1F4E79", seen.Last())
     End Sub
 
-    Private Shared Function Banner(f As Form) As Integer
-        Return Ctl(Of Label)(f, "lblBusinessDisplayName").BackColor.ToArgb() And &HFFFFFF
-    End Function
-
     <Fact>
     Public Sub Job02_LogInOpensEntryScreenAndIsLogged()
         Dim f = Start()

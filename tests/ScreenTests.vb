@@ -2,10 +2,6 @@ Imports Microsoft.Office.Interop
 
 ''' <summary>Jobs 18 to 22: colours, SetUp, user passwords, exit and hints.</summary>
 Public Class ScreenTests
-    Private Shared Function Banner(f As Form) As Integer
-        Return Ctl(Of Label)(f, "lblBusinessDisplayName").BackColor.ToArgb() And &HFFFFFF
-    End Function
-
     <Fact>
     Public Sub Job18_ColoursStepToTheNextPaletteAndBackOnTheDoubleClick()
         Dim f = Start()
