@@ -121,7 +121,7 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Book As XSSFWorkbook
         Friend Eval As IFormulaEvaluator
         Friend Formatter As New DataFormatter()
-        Public Property FullName As String
+        Friend FullName As String
 
         Friend Sub Changed()
             Eval.ClearAllCachedResultValues()

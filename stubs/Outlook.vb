@@ -11,10 +11,7 @@ Namespace Microsoft.Office.Interop.Outlook
         olMailItem = 0
     End Enum
     Public Enum OlMailRecipientType
-        olOriginator = 0
         olTo = 1
-        olCC = 2
-        olBCC = 3
     End Enum
     Public Enum OlImportance
         olImportanceLow = 0
@@ -52,7 +49,7 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Class Recipient
         Public Property Address As String
-        Public Property Type As Integer = OlMailRecipientType.olTo
+        Public Property Type As OlMailRecipientType = OlMailRecipientType.olTo
     End Class
 
     Public Class Recipients
@@ -84,11 +81,7 @@ Namespace Microsoft.Office.Interop.Outlook
             Using m As New MailMessage()
                 m.From = New MailAddress(If(SendUsingAccount?.SmtpAddress, Environment.UserName & "@localhost"))
                 For Each r In Recipients.List
-                    Select Case r.Type
-                        Case OlMailRecipientType.olCC : m.CC.Add(r.Address)
-                        Case OlMailRecipientType.olBCC : m.Bcc.Add(r.Address)
-                        Case Else : m.To.Add(r.Address)
-                    End Select
+                    m.To.Add(r.Address)
                 Next
                 m.Subject = Subject
                 m.Body = If(Body, "")

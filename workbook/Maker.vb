@@ -170,9 +170,9 @@ Public Module Maker
         Next
         For Each n In {"j_ENTITY B", "j_TRANSACTION_DATE C", "j_AMOUNT F", "j_DEBIT J", "j_CREDIT K", "j_DEBITCLASS M", "j_CREDITCLASS N", "FirstColumn B", "SecondColumn C", "ThirdColumn L"}
             Dim p = n.Split(" "c)
-            Define(p(0), "Journal!$" & p(1) & "$3:$" & p(1) & "$2002")
+            Define(p(0), "Journal!$" & p(1) & "$3:$" & p(1) & "$3002")
         Next
-        Define("Area_Transactions", "Journal!$C$3:$I$2002")
+        Define("Area_Transactions", "Journal!$C$3:$I$3002")
     End Sub
 
     ' One row per account ID: debits and credits up to enddate and before startdate, then the
