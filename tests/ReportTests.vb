@@ -56,6 +56,13 @@ Public Class ReportTests
             Application.DoEvents()
             Assert.Contains(report.Value, Rows(f))
         Next
+        Ctl(Of ComboBox)(f, "cboReports").SelectedItem = "Balance Sheet"
+        Application.DoEvents()
+        Dim lines = Ctl(Of ListView)(f, "lvwPaper").Items.Cast(Of ListViewItem)()
+        Assert.Equal(Color.FromArgb(&H2E, &H75, &HB6).ToArgb(), lines.Single(Function(i) i.Text = "Total Equity").SubItems(2).BackColor.ToArgb())
+        Assert.Equal(Color.FromArgb(&HDD, &HEB, &HF7).ToArgb(), lines.Single(Function(i) i.Text = "Total Current Assets").SubItems(2).BackColor.ToArgb())
+        Ctl(Of ComboBox)(f, "cboReports").SelectedItem = "Fixed Assets Summary"
+        Application.DoEvents()
         Assert.StartsWith("120000|", Rows(f)(0))
         f.Close()
     End Sub
