@@ -85,6 +85,35 @@ Public Module Driver
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
+    Public Sub Enter(f As frmParent, which As String, what As String, amount As String, how As String)
+        Ctl(Of RadioButton)(f, which).Checked = True
+        Type(f, "cboWhat", what)
+        Type(f, "txtHowMuch", amount)
+        Type(f, "cboHow", how)
+        Click(f, "cmdSaveEntry")
+    End Sub
+
+    Public Sub Show(f As frmParent, period As String, report As String)
+        Click(f, "imgReports")
+        Ctl(Of ComboBox)(f, "cboReportFrequency").SelectedItem = period
+        Application.DoEvents()
+        Ctl(Of ComboBox)(f, "cboReports").SelectedItem = report
+        Application.DoEvents()
+    End Sub
+
+    Public Function Rows(f As frmParent) As List(Of String)
+        Return Ctl(Of ListView)(f, "lvwPaper").Items.Cast(Of ListViewItem)().Select(
+            Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToList()
+    End Function
+
+    ''' <summary>Inserts a named sub-account under an account of a Which option, answering the prompts.</summary>
+    Public Sub AddSubAccount(f As frmParent, which As String, what As String, name As String)
+        Ctl(Of RadioButton)(f, which).Checked = True
+        Type(f, "cboWhat", what)
+        Answer(name, "")
+        Key(f, "cboWhat", Keys.Insert)
+    End Sub
+
     ''' <summary>Logs in on the login panel.</summary>
     Public Sub LogIn(f As frmParent, user As String, password As String)
         Type(f, "txtUserName", user)

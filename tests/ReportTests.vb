@@ -19,27 +19,6 @@ Public Class ReportTests
         Return f
     End Function
 
-    Friend Shared Sub Enter(f As frmParent, which As String, what As String, amount As String, how As String)
-        Ctl(Of RadioButton)(f, which).Checked = True
-        Type(f, "cboWhat", what)
-        Type(f, "txtHowMuch", amount)
-        Type(f, "cboHow", how)
-        Click(f, "cmdSaveEntry")
-    End Sub
-
-    Friend Shared Sub Show(f As frmParent, period As String, report As String)
-        Click(f, "imgReports")
-        Ctl(Of ComboBox)(f, "cboReportFrequency").SelectedItem = period
-        Application.DoEvents()
-        Ctl(Of ComboBox)(f, "cboReports").SelectedItem = report
-        Application.DoEvents()
-    End Sub
-
-    Friend Shared Function Rows(f As frmParent) As List(Of String)
-        Return Ctl(Of ListView)(f, "lvwPaper").Items.Cast(Of ListViewItem)().Select(
-            Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToList()
-    End Function
-
     <Fact>
     Public Sub Job10_ReportsAreComputedFromThePeriodsEntries()
         Dim f = WithEntries()

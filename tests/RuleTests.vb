@@ -19,7 +19,7 @@ Public Class RuleTests
         Type(f, "txtHowMuch", "800")
         Type(f, "cboHow", "First Bank")
         Click(f, "cmdSaveEntry")
-        ReportTests.Enter(f, "optFinance", "Loan Repayment", "100", "Cash")
+        Enter(f, "optFinance", "Loan Repayment", "100", "Cash")
         Key(f, "txtWhen", Keys.ShiftKey)
         Ctl(Of RadioButton)(f, "optFinance").Checked = True
         Assert.Contains("Opening Capital", Items(f, "cboWhat"))
@@ -48,7 +48,7 @@ Public Class RuleTests
         Key(f, "txtWhen", Keys.ShiftKey)
         For Each e In {Tuple.Create("200", "b"), Tuple.Create("30", "a")}
             Type(f, "txtWhy", e.Item2)
-            ReportTests.Enter(f, "optSales", "Sales", e.Item1, "Cash")
+            Enter(f, "optSales", "Sales", e.Item1, "Cash")
         Next
         Click(f, "imgList")
         Dim list = Ctl(Of ListView)(f, "lvwPaper")
@@ -89,10 +89,10 @@ Public Class RuleTests
         Dim ends As New Dictionary(Of String, Date) From {
             {"Week", first.AddDays(6)}, {"Month", first.AddMonths(1).AddDays(-1)}, {"Quarter", first.AddMonths(3).AddDays(-1)}, {"Year", first.AddMonths(12).AddDays(-1)}}
         For Each p In ends
-            ReportTests.Show(f, p.Key, "Balance Sheet")
+            Show(f, p.Key, "Balance Sheet")
             Assert.Equal("Balance Sheet for the  " & p.Key & " ended " & Format(p.Value, "Long Date"), title())
         Next
-        ReportTests.Show(f, "Week", "Balance Sheet")
+        Show(f, "Week", "Balance Sheet")
         Click(f, "cmdNext")
         Assert.EndsWith(Format(first.AddDays(13), "Long Date"), title())
         Click(f, "cmdPrevious")
@@ -105,11 +105,8 @@ Public Class RuleTests
     Public Sub ReportAccountIdIsTheBasePlusTheSubAccountsColumn()
         Dim f = Start()
         LogIn(f, "1", "1")
-        Ctl(Of RadioButton)(f, "optAssets").Checked = True
-        Type(f, "cboWhat", "Stocks & Inventory")
-        Answer("Gadgets", "")
-        Key(f, "cboWhat", Keys.Insert)
-        ReportTests.Show(f, "Year", "Inventory Tracker")
+        AddSubAccount(f, "optAssets", "Stocks & Inventory", "Gadgets")
+        Show(f, "Year", "Inventory Tracker")
         Dim ids As New List(Of Integer)
         For Each item In {"Widgets", "Gadgets"}
             Ctl(Of ComboBox)(f, "cboReports").SelectedItem = item
@@ -143,10 +140,7 @@ Public Class RuleTests
         LogIn(f, "1", "1")
         For i = 1 To 2
             If i = 2 Then
-                Ctl(Of RadioButton)(f, "optAssets").Checked = True
-                Type(f, "cboWhat", "Equipment")
-                Answer("Laptop", "")
-                Key(f, "cboWhat", Keys.Insert)
+                AddSubAccount(f, "optAssets", "Equipment", "Laptop")
             End If
             Raise(Ctl(Of PictureBox)(f, "imgLogo"), "DoubleClick")
             Click(Application.OpenForms.Cast(Of Form)().Single(Function(x) x.Name = "frmSetUp"), "cmdOk")

@@ -75,7 +75,7 @@ Public Class ScreenTests
     Public Sub Job21_ExitSavesWhatWasEnteredAndCloses()
         Dim f = Start()
         LogIn(f, "1", "1")
-        ReportTests.Enter(f, "optSales", "Sales", "75", "Cash")
+        Enter(f, "optSales", "Sales", "75", "Cash")
         Click(f, "imgExit")
         Assert.False(f.Visible)
         Dim book = Saved()
