@@ -59,6 +59,12 @@ Public Module Driver
         Application.DoEvents()
     End Sub
 
+    ''' <summary>Types into a combo box's edit field as the keyboard does: the text alone, no item picked.</summary>
+    Public Sub TypeKeys(f As Form, name As String, text As String)
+        CType(GetType(ComboBox).GetField("textbox_ctrl", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Ctl(Of ComboBox)(f, name)), Control).Text = text
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Queues the answers for the next modal dialogs: typed into an InputBox, or Ok for a MsgBox.</summary>
     Public Sub Answer(ParamArray texts() As String)
         For Each t In texts

@@ -155,13 +155,19 @@ Public Class JobTests
     Public Sub Job08_ClearEntryEmptiesTheFields()
         Dim f = Start()
         LogIn(f, "1", "1")
-        Ctl(Of RadioButton)(f, "optSales").Checked = True
-        Type(f, "cboWhat", "Sales")
-        Type(f, "txtHowMuch", "5")
+        ' An account typed into What, then one picked from its list.
+        Ctl(Of RadioButton)(f, "optOperations").Checked = True
+        TypeKeys(f, "cboWhat", "Rent")
+        Type(f, "txtHowMuch", "55")
         Type(f, "txtWho", "Ada")
         Click(f, "cmdClearEntry")
         Assert.Equal({"", "", ""}, {"cboWhat", "txtHowMuch", "txtWho"}.Select(Function(n) Ctl(Of Control)(f, n).Text))
-        Assert.False(Ctl(Of RadioButton)(f, "optSales").Checked)
+        Assert.False(Ctl(Of RadioButton)(f, "optOperations").Checked)
+        Ctl(Of RadioButton)(f, "optSales").Checked = True
+        Ctl(Of ComboBox)(f, "cboWhat").SelectedItem = "Sales"
+        Type(f, "txtHowMuch", "5")
+        Click(f, "cmdClearEntry")
+        Assert.Equal({"", ""}, {"cboWhat", "txtHowMuch"}.Select(Function(n) Ctl(Of Control)(f, n).Text))
         Enter(f, "optSales", "Sales", "5", "Cash")
         Assert.Empty(Dialogs)
         Click(f, "imgExit")
