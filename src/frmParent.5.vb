@@ -92,6 +92,10 @@ Partial Public Class frmParent
 
         LoadEntriesList()
         ManagePanels(True, True, False, False, False, False)
+        ' Under Mono a ListView refilled while hidden shows its column titles again only when its
+        ' header is laid out anew on screen.
+        lvwPaper.HeaderStyle = ColumnHeaderStyle.None
+        lvwPaper.HeaderStyle = ColumnHeaderStyle.Clickable
         lblBusinessDisplayName.Width = EXTENDED_WIDTH
         lblReportTitle.Width = EXTENDED_WIDTH
 

@@ -187,7 +187,7 @@ Public Class JobTests
         Next
         Click(f, "imgList")
         Dim list = Ctl(Of ListView)(f, "lvwPaper")
-        Assert.Equal(2, list.Items.Count)
+        Assert.Equal({"1", "2"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).OrderBy(Function(t) t))
         Assert.Equal({"No.", "Date", "Why", "Who", "Amount"}, list.Columns.Cast(Of ColumnHeader)().Take(5).Select(Function(c) c.Text))
         Raise(list, "ColumnClick", New ColumnClickEventArgs(4))
         Assert.Equal("> Amount", list.Columns(4).Text)

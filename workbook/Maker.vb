@@ -165,16 +165,17 @@ Public Module Maker
 
     Private Sub WriteJournal()
         Dim s = book.CreateSheet("Journal")
-        Put(s, "A1", "Journal")
+        ' Column titles on the sheet's first row and entries from row 2: the code numbers an entry
+        ' as its sheet row less one.
         Dim titles = {"No.", "Entity", "Date", "Why", "Who", "Amount", "Which", "What", "How", "Debit", "Credit", "Time Stamp", "Debit Class", "Credit Class"}
         For i = 0 To titles.Length - 1
-            Put(s, CellReference.ConvertNumToColString(i) & "2", titles(i))
+            Put(s, CellReference.ConvertNumToColString(i) & "1", titles(i))
         Next
         For Each n In {"j_ENTITY B", "j_TRANSACTION_DATE C", "j_AMOUNT F", "j_DEBIT J", "j_CREDIT K", "j_DEBITCLASS M", "j_CREDITCLASS N", "FirstColumn B", "SecondColumn C", "ThirdColumn L"}
             Dim p = n.Split(" "c)
-            Define(p(0), "Journal!$" & p(1) & "$3:$" & p(1) & "$3002")
+            Define(p(0), "Journal!$" & p(1) & "$2:$" & p(1) & "$3001")
         Next
-        Define("Area_Transactions", "Journal!$C$3:$I$3002")
+        Define("Area_Transactions", "Journal!$C$2:$I$3001")
     End Sub
 
     ' One row per account ID: debits and credits up to enddate and before startdate, then the
