@@ -179,11 +179,7 @@ Public Class JobTests
         Dim f = Start()
         LogIn(f, "1", "1")
         For Each amount In {"30", "20"}
-            Ctl(Of RadioButton)(f, "optSales").Checked = True
-            Type(f, "cboWhat", "Sales")
-            Type(f, "txtHowMuch", amount)
-            Type(f, "cboHow", "Cash")
-            Click(f, "cmdSaveEntry")
+            Enter(f, "optSales", "Sales", amount, "Cash")
         Next
         Click(f, "imgList")
         Dim list = Ctl(Of ListView)(f, "lvwPaper")

@@ -157,9 +157,10 @@ Public Module Maker
             Next
         Next
         Define("xxPaymentReceipt", "Accounts!$A$2:$A$" & r - 1)
-        Define("xx_ACCOUNT_NAME", "Accounts!$B$2:$B$" & r - 1)
-        ' "List": what the code reads as SelectedWhich() & "List" while no Which option is checked.
-        Define("List", "Accounts!$B$2:$B$" & r - 1)
+        ' "List" is what the code reads as SelectedWhich() & "List" while no Which option is checked.
+        For Each n In {"xx_ACCOUNT_NAME", "List"}
+            Define(n, "Accounts!$B$2:$B$" & r - 1)
+        Next
         Define("xx_ACCOUNT_ID", "Accounts!$C$2:$C$" & r - 1)
     End Sub
 
