@@ -29,7 +29,7 @@ Partial Public Class frmParent
                                ReportNames.Item("YBANKRECONCILIATION").RefersToRange)
         ReportNames = Nothing
 
-        rgReports.PrintOutEx(ActivePrinter:=True)
+        rgReports.PrintOutEx()
     End Sub
 
     '''''''''''''''''''''''''''''''''''''''''''''''''' MAILING ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''

@@ -36,11 +36,9 @@ Partial Public Class frmParent
             ' the range.
             rgTarget = rgTarget.Rows(iNo + 1)
 
-            Call DoSave()
-
-            ' The form is cleared only after DoSave returns, so a failed save keeps the typed
+            ' The form is cleared only when DoSave succeeds, so a failed save keeps the typed
             ' entry on screen.
-            Call ClearEntryScreen()
+            If DoSave() Then Call ClearEntryScreen()
         End If
     End Sub
     Private Sub cmdClearEntry_Click1(sender As Object, e As EventArgs) Handles cmdClearEntry.Click

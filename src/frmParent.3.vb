@@ -3,7 +3,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class frmParent
     Inherits System.Windows.Forms.Form
 
-    Public Sub DoSave()
+    Public Function DoSave() As Boolean
         Dim rgSort As Excel.Range
         Dim lAcct1 As Long
         Dim vSum1 As Object
@@ -37,7 +37,7 @@ Partial Public Class frmParent
                     ' Only columns 1 to 4 are cleared. The row number and entity already written
                     ' remain, and no sort or save takes place.
                     rgTarget.Cells(1, 1).Resize(1, 4).ClearContents()
-                    Exit Sub
+                    Exit Function
                 End If
         End If
         rgTarget.Cells(1, 5).Value = SelectedWhich
@@ -63,19 +63,20 @@ Partial Public Class frmParent
         End If
         ' Offset of the matched column from the list's first column, less one. For example, with
         ' the list starting in column C (3) and the match in E (5), the offset is 1. A match in
-        ' the first column gives -1, which is raised to 0 below.
-        lAcct1 = rgGroup1.Column - rgIn1.Column - 1
-
-        If lAcct1 < 0 Then lAcct1 = 0
-        'so range rgGroup1 is one before the column of Accounts
-        vSum1 = xlApp.Intersect(rgIn1.EntireColumn, rgGroup1.EntireRow).Cells(1, 2).Value + lAcct1
-        '
+        ' the first column gives -1, which is raised to 0 below. A What found in no list leaves
+        ' its side of the entry empty.
         blReceipt = False
-        ' An "R" in the xxPaymentReceipt column of the matched row sends the account to column 9;
-        ' any other value sends it to column 8.
-        blReceipt = (xlApp.Intersect(AppNames("xxPaymentReceipt").RefersToRange, rgGroup1.EntireRow).Value = "R")
-
         If Not (rgGroup1 Is Nothing) Then    'Not in 'ProfitLoss' item, in "ReceiptsList" or the "PaymentsList"
+            lAcct1 = rgGroup1.Column - rgIn1.Column - 1
+
+            If lAcct1 < 0 Then lAcct1 = 0
+            'so range rgGroup1 is one before the column of Accounts
+            vSum1 = xlApp.Intersect(rgIn1.EntireColumn, rgGroup1.EntireRow).Cells(1, 2).Value + lAcct1
+            '
+            ' An "R" in the xxPaymentReceipt column of the matched row sends the account to column 9;
+            ' any other value sends it to column 8.
+            blReceipt = (xlApp.Intersect(AppNames("xxPaymentReceipt").RefersToRange, rgGroup1.EntireRow).Value = "R")
+
             If blReceipt Then rgTarget.Cells(1, 9).Value = vSum1 Else rgTarget.Cells(1, 8).Value = vSum1
         End If
 
@@ -95,17 +96,17 @@ Partial Public Class frmParent
                 End If
             End If
 
-            lAcct2 = rgGroup2.Column - rgIn2.Column - 1
-
-            If lAcct2 < 0 Then lAcct2 = 0
-            vSum2 = xlApp.Intersect(rgIn2.EntireColumn, rgGroup2.EntireRow).Cells(1, 2).Value + lAcct2
-            '
             blReceipt = False
-            ' The flag is re-read from the money-list row, so the column used for vSum2 follows
-            ' that row, not the category.
-            blReceipt = (xlApp.Intersect(AppNames("xxPaymentReceipt").RefersToRange, rgGroup2.EntireRow).Value = "R")
-
             If Not (rgGroup2 Is Nothing) Then
+                lAcct2 = rgGroup2.Column - rgIn2.Column - 1
+
+                If lAcct2 < 0 Then lAcct2 = 0
+                vSum2 = xlApp.Intersect(rgIn2.EntireColumn, rgGroup2.EntireRow).Cells(1, 2).Value + lAcct2
+                '
+                ' The flag is re-read from the money-list row, so the column used for vSum2 follows
+                ' that row, not the category.
+                blReceipt = (xlApp.Intersect(AppNames("xxPaymentReceipt").RefersToRange, rgGroup2.EntireRow).Value = "R")
+
                 If blReceipt Then rgTarget.Cells(1, 9).Value = vSum2 Else rgTarget.Cells(1, 8).Value = vSum2
             End If
         End If
@@ -129,12 +130,16 @@ Partial Public Class frmParent
             Key3:=AppNames("ThirdColumn").RefersToRange, Order3:=Excel.XlSortOrder.xlAscending, _
             Header:=Excel.XlYesNoGuess.xlNo, Orientation:=Excel.XlSortOrientation.xlSortColumns)
 
-        ' A failed save is ignored and the entry stays unsaved without notice.
+        ' A failed save is told, and DoSave returns False so the entry stays on screen.
         On Error Resume Next
         simplifY.Save()
+        If Err.Number <> 0 Then
+            MsgBox("The workbook could not be saved: " & Err.Description, MsgBoxStyle.Critical, "SollaVex-SAApp")
+            Exit Function
+        End If
         On Error GoTo 0
-        '
-    End Sub
+        DoSave = True
+    End Function
     Public Sub UpdateFXSchedule()
         Dim strColumns As String = ""
         Dim rgExceptions As Excel.Range = Nothing

@@ -337,6 +337,8 @@ Partial Public Class frmParent
                 SelectedWhichIndex = 4
             Case True = optPersonal.Checked
                 SelectedWhichIndex = 5
+            Case True = optSales.Checked
+                SelectedWhichIndex = 6
         End Select
     End Function
 

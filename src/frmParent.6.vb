@@ -59,6 +59,11 @@ Partial Public Class frmParent
                 End If
             Next ColCntr
             On Error GoTo 0
+            ' A name found in no account has no row to add to or remove from.
+            If iFound = 0 Then
+                MsgBox("Select an item before Inserting or Deleting")
+                Exit Sub
+            End If
         End If
         ' cntr is now on 0 until 18, based on the cached value column
         '------------------------------------------------------------------------------------------------------
@@ -86,7 +91,7 @@ Partial Public Class frmParent
                 rgFound.Cells(iFound, 3).value = strNewName
             Else
                 'insert the name in the list in the first column - the top value will always be not null account`and undersr-11,12 
-                If rgFound.Cells(iFound, 1).End(Excel.XlDirection.xlToRight).column - AppNames.Item("xx_ACCOUNT_NAME").RefersToRange.Column < 20 Then
+                If rgFound.Cells(iFound, 1).End(Excel.XlDirection.xlToRight).column - AppNames.Item("xx_ACCOUNT_NAME").RefersToRange.Column <= 20 Then
                     rgFound.Cells(iFound, 1).End(Excel.XlDirection.xlToRight).Cells(1, 2).value = strNewName
                     ' The re-sort keeps the sub-account names alphabetical and moves blanks to the
                     ' end of the row.

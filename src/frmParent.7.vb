@@ -124,8 +124,9 @@ Partial Public Class frmParent
   End Sub
 
   Public Sub UpdateJournalWithBankRecItems(ByVal dblBnkRecBankCharges, ByVal dblBnkRecInterestExpense, ByVal dblBnkRecInterestIncome, ByVal dblBnkRecUncreditedLodgements)
-    'Check to see that there is something to be done.
-    If dblBnkRecBankCharges = 0 And dblBnkRecInterestExpense = 0 And dblBnkRecInterestIncome = 0 And dblBnkRecUncreditedLodgements = 0 Then Exit Sub
+    'Check to see that there is something to be done. Uncredited lodgements are a timing
+    'difference to reconcile, not a journal item, so they alone post nothing.
+    If dblBnkRecBankCharges = 0 And dblBnkRecInterestExpense = 0 And dblBnkRecInterestIncome = 0 Then Exit Sub
 
     Dim arrNames, arrValue
     ' CountA counts only non-empty cells, so this assumes the journal dates run unbroken from the
@@ -179,6 +180,11 @@ Partial Public Class frmParent
       'Now let the user overwrite the synthetic values.
       dblInv_WIPBal = InputBox("Please enter your Work In Progress Stock Balance", "SollaVex-SAApp - Inventory Tracker", 0)
       dblInv_FinshedGoodsBal = InputBox("Please enter your Finished Goods Stock Balance", "SollaVex-SAApp - Inventory Tracker", 0)
+      ' A cancelled or non-numeric balance posts nothing.
+      If Not IsNumeric(dblInv_WIPBal) Or Not IsNumeric(dblInv_FinshedGoodsBal) Then
+        MsgBox("Both stock balances must contain numbers", MsgBoxStyle.Critical, "SollaVex-SAApp - Inventory Tracker")
+        Exit Sub
+      End If
       AppNames.Item("WorkInProgress_Balance").RefersToRange.value = dblInv_WIPBal
       AppNames.Item("FinishedGoods_Balance").RefersToRange.value = dblInv_FinshedGoodsBal
       'create journal entries with these two balances.

@@ -40,7 +40,7 @@ Partial Public Class frmParent
                 bPrint = False
                 'date columns
                 If (UCase(xRange) = "XTRIALBALANCE" And (ColCntr <> 5)) Or (UCase(xRange) = "XTRIALBALANCE" And (ColCntr <> 8)) Or (UCase(xRange) <> "XTRIALBALANCE") Then
-                    bPrint = (InStr(xRange, "XBALANCESHEET XPROFITNLOSS XCASHFLOW ") > 0 And (ColCntr = 1 Or ColCntr = 4))
+                    bPrint = (InStr("XBALANCESHEET XPROFITNLOSS XCASHFLOW ", xRange) > 0 And (ColCntr = 1 Or ColCntr = 4))
                     bPrint = bPrint Or (ColCntr = 2 And UCase(xRange) = "XTRIALBALANCE")
                     bPrint = bPrint Or (ColCntr <= 2 And UCase(xRange) = "XBANKRECONCILIATION") Or (ColCntr = 3 And UCase(xRange) = "XFIXEDASSETSSUMMARY")
                     ' Row 0 of a range is the row just above it in Excel, so headers are read from
@@ -298,6 +298,8 @@ SkipLineI:    'So we can skip blank lines in TB & FAS
         ' Draw the header text.
         Dim the_font As New System.Drawing.Font("Arial", 8, FontStyle.Bold)
         e.Graphics.DrawString(e.Header.Text, the_font, Brushes.White, e.Bounds, format1)
+        the_font.Dispose()
+        format1.Dispose()
 
     End Sub
     Private Sub txtFXRate_Leave(sender As Object, e As EventArgs) Handles txtFXRate.Leave

@@ -115,7 +115,7 @@ Module modMain
         If Trim(suUsr1) <> "" And suUsr1 <> u1Name And u1Name = "1" Then
             y.Item("User1Name").RefersToRange.Value = suUsr1
             y.Item("User1Password").RefersToRange.Value = suPwd1
-        ElseIf u1Name <> "1" Then
+        ElseIf Trim(suUsr1) <> "" And u1Name <> "1" Then
             'get the old password and name
             oldu1Name = InputBox("Please enter the old username1", "SollaVex-SAApp") 'u1Name
             oldu1 = InputBox("Please enter the old password for user1", "SollaVex-SAApp") 'u1
@@ -132,7 +132,7 @@ Module modMain
         If Trim(suUsr2) <> "" And suUsr2 <> u2Name And u2Name = "2" Then
             y.Item("User2Name").RefersToRange.Value = suUsr2
             y.Item("User2Password").RefersToRange.Value = suPwd2
-        ElseIf u2Name <> "2" Then
+        ElseIf Trim(suUsr2) <> "" And u2Name <> "2" Then
             'get the old password and name
             oldu2Name = InputBox("Please enter the old username2", "SollaVex-SAApp") 'u2Name
             oldu2 = InputBox("Please enter the old password for user2", "SollaVex-SAApp") 'u2
@@ -150,7 +150,7 @@ Module modMain
         If Trim(suUsr3) <> "" And suUsr3 <> u3Name And u3Name = "3" Then
             y.Item("User3Name").RefersToRange.Value = suUsr3
             y.Item("User3Password").RefersToRange.Value = suPwd3
-        ElseIf u3Name <> "3" Then
+        ElseIf Trim(suUsr3) <> "" And u3Name <> "3" Then
             'get the old password and name
             oldu3Name = InputBox("Please enter the old username3", "SollaVex-SAApp") 'u3Name
             oldu3 = InputBox("Please enter the old password for user3", "SollaVex-SAApp") 'u3

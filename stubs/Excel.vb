@@ -671,6 +671,8 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub PrintOutEx(Optional From As Object = Nothing, Optional [To] As Object = Nothing, Optional Copies As Object = Nothing,
                               Optional Preview As Object = Nothing, Optional ActivePrinter As Object = Nothing, Optional PrintToFile As Object = Nothing,
                               Optional Collate As Object = Nothing, Optional PrToFileName As Object = Nothing, Optional IgnorePrintAreas As Object = Nothing)
+            ' The stand-in is the only printer: one asked for by name is not installed, as Excel says.
+            If ActivePrinter IsNot Nothing Then Throw New Global.System.Runtime.InteropServices.COMException("Printer not found: " & CStr(ActivePrinter))
             Directory.CreateDirectory(Application.PrintFolder)
             PlainPdf.Write(Path.Combine(Application.PrintFolder, "Printout " & Now.ToString("yyyyMMdd-HHmmss-fff") & ".pdf"), Pages())
         End Sub

@@ -78,6 +78,9 @@ Public Class ReportTests
         Ctl(Of ComboBox)(f, "cboReports").SelectedItem = "Widgets"
         Application.DoEvents()
         Assert.Equal("|400.00||400.00", String.Join("|", Rows(f)(0).Split("|"c).Skip(1).Where(Function(s, i) i <> 1)))
+        Answer("", "70", "")
+        Key(f, "cboReports", Keys.Enter)
+        Assert.Contains(Dialogs, Function(d) d.Contains("must contain numbers"))
         Answer("50", "70")
         Key(f, "cboReports", Keys.Enter)
         Assert.Equal("520.00", Rows(f).Last().Split("|"c).Last())

@@ -60,6 +60,13 @@ Public Class ScreenTests
         Answer("ada", "wrong", "")
         Click(s, "cmdUpdatePaswords")
         Assert.Contains(Dialogs, Function(d) d.Contains("user1 name or password you entered is incorrect"))
+        ' User 1 left blank while user 2 is set: user 1 stays as it is.
+        Type(s, "txtUserName1", "")
+        Type(s, "txtUserPassword1", "")
+        Type(s, "txtUserName2", "cy")
+        Type(s, "txtUserPassword2", "pw")
+        Answer("ada", "secret")
+        Click(s, "cmdUpdatePaswords")
         s.Close()
         Click(f, "imgExit")
         f = New frmParent
