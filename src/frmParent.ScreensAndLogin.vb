@@ -381,7 +381,7 @@ Partial Public Class frmParent
             With dtPicker
                 If .MinDate = AppNames.Item("InitialisationDate").RefersToRange.Value Then
                     .MaxDate = Now
-                    If DatePart(DateInterval.Day, Now) > 7 Then
+                    If DatePart(DateInterval.Day, Now) > PREVIOUSMONTH_BACKPOST_CUTOFFDAY Then
                         StartDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -1) + 1)
                         .MinDate = StartDate
                     Else
@@ -470,7 +470,7 @@ Partial Public Class frmParent
         ToolStripStatusLabel1.Width = 467
 
         With dtPicker
-            If DatePart(DateInterval.Day, Now) > 7 Then
+            If DatePart(DateInterval.Day, Now) > PREVIOUSMONTH_BACKPOST_CUTOFFDAY Then
                 .MinDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -1) + 1)
             Else
                 .MinDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -2) + 1)
