@@ -13,17 +13,15 @@ Partial Public Class frmParent
 
     Public Sub ColourAppControls()
         With Me
-            Dim colourView1 As Color
             .BackColor = Color.White
-            ' Int turns the stored workbook colour into the integer that FromOle expects.
-            .lblWelcome.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
-            .cmdSaveEntry.BackColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+            .lblWelcome.ForeColor = ColorTranslator.FromOle(Me.AppColour1)
+            .cmdSaveEntry.BackColor = ColorTranslator.FromOle(Me.AppColour1)
 
             With .cboReports
                 .BackColor = .BackColor
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
-            .lblHow.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+            .lblHow.ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             .lblHowMuch.ForeColor = .lblHow.ForeColor
             .lblWhy.ForeColor = .lblHow.ForeColor
             .lblWhat.ForeColor = .lblHow.ForeColor
@@ -33,52 +31,52 @@ Partial Public Class frmParent
             .lblBanner.ForeColor = .lblHow.ForeColor
 
             ' blBackShift switches the business name banner to the second palette colour.
-            .lblBusinessDisplayName.BackColor = ColorTranslator.FromOle(Int(IIf(blBackShift, AppColour2, AppColour1)))
+            .lblBusinessDisplayName.BackColor = ColorTranslator.FromOle(IIf(blBackShift, AppColour2, AppColour1))
 
             .ToolStripStatusLabel1.BackColor = lblBusinessDisplayName.BackColor
             .ToolStripStatusLabel1.ForeColor = Color.White
 
             With .lblReportTitle
-                .BackColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(Me.AppColour1)
                 .ForeColor = lblBusinessDisplayName.ForeColor
             End With
 
             'Entry Fields
             With .txtWhen
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
 
             With .cboWhat
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
 
             With .txtHowMuch
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
 
             With .cboHow
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
 
             With .txtWho
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
 
             With .txtWhy
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             End With
 
             .pnlPaper.BackColor = .BackColor
 
-            .pnlEntry.BackColor = ColorTranslator.FromOle(Int(Me.AppColour3))
+            .pnlEntry.BackColor = ColorTranslator.FromOle(Me.AppColour3)
             .pnlWhich.BackColor = .pnlEntry.BackColor
-            .pnlWhich.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour2))
+            .pnlWhich.ForeColor = ColorTranslator.FromOle(Me.AppColour2)
 
             .optSales.BackColor = .pnlWhich.BackColor
             .optAssets.BackColor = .pnlWhich.BackColor
@@ -86,30 +84,30 @@ Partial Public Class frmParent
             .optPersonal.BackColor = .pnlWhich.BackColor
             .optOperations.BackColor = .pnlWhich.BackColor
             .optFinance.BackColor = .pnlWhich.BackColor
-            .optSales.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
+            .optSales.ForeColor = ColorTranslator.FromOle(AppColour1)
             .optAssets.ForeColor = .optSales.ForeColor
             .optPeople.ForeColor = .optSales.ForeColor
             .optPersonal.ForeColor = .optSales.ForeColor
             .optOperations.ForeColor = .optSales.ForeColor
             .optFinance.ForeColor = .optSales.ForeColor
 
-            .lblCurrencyRate.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+            .lblCurrencyRate.ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             .lblCCY.BackColor = .pnlWhich.BackColor
             .lblExchRate.BackColor = .pnlWhich.BackColor
-            .lblExchRate.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
-            .lblCCY.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
+            .lblExchRate.ForeColor = ColorTranslator.FromOle(Me.AppColour1)
+            .lblCCY.ForeColor = ColorTranslator.FromOle(Me.AppColour1)
             With .cboCCY
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(AppColour1)
             End With
             With .txtExchRate
-                .BackColor = ColorTranslator.FromOle(Int(AppColour4))
-                .ForeColor = ColorTranslator.FromOle(Int(AppColour1))
+                .BackColor = ColorTranslator.FromOle(AppColour4)
+                .ForeColor = ColorTranslator.FromOle(AppColour1)
             End With
 
             'PAPER
-            .lvwPaper.ForeColor = ColorTranslator.FromOle(Int(Me.AppColour1))
-            .lvwPaper.BackColor = ColorTranslator.FromOle(Int(Me.AppColour5))
+            .lvwPaper.ForeColor = ColorTranslator.FromOle(Me.AppColour1)
+            .lvwPaper.BackColor = ColorTranslator.FromOle(Me.AppColour5)
             .lvwPaper.BorderStyle = BorderStyle.FixedSingle
             'Paper Controls
             .pnlReportControls.BackColor = .BackColor
@@ -128,10 +126,10 @@ Partial Public Class frmParent
             .txtFXRate.ForeColor = .lvwPaper.ForeColor
             'CALENDAR
             .dtPicker.CalendarMonthBackground = .lvwPaper.BackColor
-            .dtPicker.CalendarTitleBackColor = ColorTranslator.FromOle(Int(Me.AppColour1))
-            .dtPicker.CalendarTrailingForeColor = ColorTranslator.FromOle(Int(Me.AppColour2))
+            .dtPicker.CalendarTitleBackColor = ColorTranslator.FromOle(Me.AppColour1)
+            .dtPicker.CalendarTrailingForeColor = ColorTranslator.FromOle(Me.AppColour2)
             .dtPicker.CalendarForeColor = .lvwPaper.ForeColor
-            .dtPicker.CalendarTitleForeColor = ColorTranslator.FromOle(Int(Me.AppColour5))
+            .dtPicker.CalendarTitleForeColor = ColorTranslator.FromOle(Me.AppColour5)
 
         End With
 

@@ -190,7 +190,6 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub imgColours_Click(ByVal sender As Object, ByVal e As EventArgs) Handles imgColours.Click
-        Dim ua As System.Drawing.Color
 
 
         ManageColours()
@@ -204,11 +203,11 @@ Partial Public Class frmParent
 
                     ' Even rows use AppColour4 as background, odd rows AppColour5.
                     If RowCntr Mod 2 = 0 Then
-                        lvwItem.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
-                        lvwItem.BackColor = ColorTranslator.FromOle(Int(AppColour4))
+                        lvwItem.ForeColor = ColorTranslator.FromOle(AppColour1)
+                        lvwItem.BackColor = ColorTranslator.FromOle(AppColour4)
                     Else
-                        lvwItem.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
-                        lvwItem.BackColor = ColorTranslator.FromOle(Int(AppColour5))
+                        lvwItem.ForeColor = ColorTranslator.FromOle(AppColour1)
+                        lvwItem.BackColor = ColorTranslator.FromOle(AppColour5)
                     End If
 
                 Next

@@ -10,7 +10,6 @@ Partial Public Class frmParent
     ''' </summary>
     Private Sub imgPrint_Click(sender As Object, e As EventArgs) Handles imgPrint.Click
         Dim sFolderPath, sFileName As String
-        Dim ReportNames As Excel.Names
 
         ' Index 0 in both combo boxes is treated as "nothing chosen", so printing needs a real
         ' choice in each.
@@ -20,14 +19,12 @@ Partial Public Class frmParent
         sFolderPath = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         sFileName = sFolderPath & "\SollaVex-SAApp Reports" & AppFunction.RandBetween(100000, 999999) & ".pdf"
 
-        ReportNames = AppNames
         ' Excel's Union only joins ranges on one worksheet, so all seven named ranges must stay on
         ' a single sheet. Any missing name raises an error before printing starts.
-        rgReports = xlApp.Union(ReportNames.Item("YBALANCESHEET").RefersToRange, ReportNames.Item("YPROFITNLOSS").RefersToRange, _
-                               ReportNames.Item("YCASHFLOW").RefersToRange, ReportNames.Item("YFINANCIALRATIOS").RefersToRange, _
-                               ReportNames.Item("YFIXEDASSETSSUMMARY").RefersToRange, ReportNames.Item("YINVENTORYTRACKER").RefersToRange, _
-                               ReportNames.Item("YBANKRECONCILIATION").RefersToRange)
-        ReportNames = Nothing
+        rgReports = xlApp.Union(AppNames.Item("YBALANCESHEET").RefersToRange, AppNames.Item("YPROFITNLOSS").RefersToRange, _
+                               AppNames.Item("YCASHFLOW").RefersToRange, AppNames.Item("YFINANCIALRATIOS").RefersToRange, _
+                               AppNames.Item("YFIXEDASSETSSUMMARY").RefersToRange, AppNames.Item("YINVENTORYTRACKER").RefersToRange, _
+                               AppNames.Item("YBANKRECONCILIATION").RefersToRange)
 
         rgReports.PrintOutEx()
     End Sub
@@ -100,8 +97,8 @@ Partial Public Class frmParent
 
         ' A date before today takes AppColour2; today or later takes AppColour4. The values are
         ' OLE colours, so 255 gives pure red.
-        If CType(txtWhen.Text, Date) < Date.Today Then txtWhen.BackColor = ColorTranslator.FromOle(Int(AppColour2)) Else _
-            txtWhen.BackColor = ColorTranslator.FromOle(Int(AppColour4))
+        If CType(txtWhen.Text, Date) < Date.Today Then txtWhen.BackColor = ColorTranslator.FromOle(AppColour2) Else _
+            txtWhen.BackColor = ColorTranslator.FromOle(AppColour4)
     End Sub
 
     Private Sub cboHow_Enter(sender As Object, e As EventArgs) Handles cboHow.Enter

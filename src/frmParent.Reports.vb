@@ -49,9 +49,9 @@ Partial Public Class frmParent
                         If IsDate(SelectedReportRange.Cells(0, ColCntr).value) Then
                             ' The width of 10 is temporary. Every column is resized once all rows
                             ' are loaded.
-                            .Columns.Add(Format(SelectedReportRange.Cells(0, ColCntr).value, "MMM d yyyy"), 10 * 1, IIf(bPrint = True, HorizontalAlignment.Left, HorizontalAlignment.Right))
+                            .Columns.Add(Format(SelectedReportRange.Cells(0, ColCntr).value, "MMM d yyyy"), 10, IIf(bPrint = True, HorizontalAlignment.Left, HorizontalAlignment.Right))
                         Else
-                            .Columns.Add(CStr(SelectedReportRange.Cells(0, ColCntr).value), 10 * 1, IIf(bPrint = True, HorizontalAlignment.Left, HorizontalAlignment.Right))
+                            .Columns.Add(CStr(SelectedReportRange.Cells(0, ColCntr).value), 10, IIf(bPrint = True, HorizontalAlignment.Left, HorizontalAlignment.Right))
                         End If
                     Else
                         .Columns.Add("")
@@ -128,11 +128,11 @@ Partial Public Class frmParent
                                     If [cType] = "S" Then
                                         ' Excel colours are OLE colour integers, so they are
                                         ' converted rather than used as ARGB.
-                                        lvwItem.SubItems(ColCntr - 1).ForeColor = ColorTranslator.FromOle(Int(AppColour2))
+                                        lvwItem.SubItems(ColCntr - 1).ForeColor = ColorTranslator.FromOle(AppColour2)
                                         lvwItem.SubItems(ColCntr - 1).Font = New System.Drawing.Font(.Font, FontStyle.Bold)
-                                        lvwItem.SubItems(ColCntr - 1).BackColor = ColorTranslator.FromOle(Int(AppColour3))
+                                        lvwItem.SubItems(ColCntr - 1).BackColor = ColorTranslator.FromOle(AppColour3)
                                     ElseIf [cType] = "T" Then
-                                        lvwItem.SubItems(ColCntr - 1).BackColor = ColorTranslator.FromOle(Int(AppColour2))
+                                        lvwItem.SubItems(ColCntr - 1).BackColor = ColorTranslator.FromOle(AppColour2)
                                         lvwItem.SubItems(ColCntr - 1).ForeColor = Color.White
                                         lvwItem.SubItems(ColCntr - 1).Font = New System.Drawing.Font(.Font, FontStyle.Bold)
                                     End If

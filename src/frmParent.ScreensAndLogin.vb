@@ -109,11 +109,9 @@ Partial Public Class frmParent
     End Sub
 
     Public Sub LoadEntriesList()
-        Dim lstView As ListView
         Dim lstColumn As ColumnHeader
         Dim rgSort As Excel.Range
         Dim strTransDate As String
-        Dim AppBackColor As Color
 
         If Not blInitialising Then
             With ProgressBar1
@@ -122,7 +120,7 @@ Partial Public Class frmParent
                 .BackColor = lblReportTitle.BackColor
                 .ForeColor = lvwPaper.BackColor
             End With
-            ToolStripStatusLabel1.Text = "Loading your transaction entries, please wait . . . .".ToString
+            ToolStripStatusLabel1.Text = "Loading your transaction entries, please wait . . . ."
         End If
 
         rgTarget = AppNames.Item("Area_Transactions").RefersToRange
@@ -133,8 +131,7 @@ Partial Public Class frmParent
 
         lvwPaper.Sort()
 
-        lstView = lvwPaper
-        With lstView
+        With lvwPaper
             .Visible = False
             .Clear()
             .Sorting = System.Windows.Forms.SortOrder.Ascending
@@ -165,11 +162,11 @@ Partial Public Class frmParent
                 If rgSort.Cells(RowCntr, 2).value = AppNames.Item("i_ENTITY_ID").RefersToRange.Value Then
                     lvwItem = New ListViewItem
                     If (RowCntr Mod 2) = 0 Then
-                        lvwItem.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
-                        lvwItem.BackColor = ColorTranslator.FromOle(Int(AppColour4))
+                        lvwItem.ForeColor = ColorTranslator.FromOle(AppColour1)
+                        lvwItem.BackColor = ColorTranslator.FromOle(AppColour4)
                     Else
-                        lvwItem.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
-                        lvwItem.BackColor = ColorTranslator.FromOle(Int(AppColour5))
+                        lvwItem.ForeColor = ColorTranslator.FromOle(AppColour1)
+                        lvwItem.BackColor = ColorTranslator.FromOle(AppColour5)
                     End If
                     lvwItem.Text = rgSort.Cells(RowCntr, 1).value
 
@@ -207,11 +204,11 @@ Partial Public Class frmParent
             For RowCntr = 0 To .Items.Count - 1
                 lvwItem = .Items.Item(RowCntr)
                 If (RowCntr Mod 2) = 0 Then
-                    lvwItem.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
-                    lvwItem.BackColor = ColorTranslator.FromOle(Int(AppColour4))
+                    lvwItem.ForeColor = ColorTranslator.FromOle(AppColour1)
+                    lvwItem.BackColor = ColorTranslator.FromOle(AppColour4)
                 Else
-                    lvwItem.ForeColor = ColorTranslator.FromOle(Int(AppColour1))
-                    lvwItem.BackColor = ColorTranslator.FromOle(Int(AppColour5))
+                    lvwItem.ForeColor = ColorTranslator.FromOle(AppColour1)
+                    lvwItem.BackColor = ColorTranslator.FromOle(AppColour5)
                 End If
             Next
 
@@ -221,7 +218,7 @@ Partial Public Class frmParent
         End With
 
         ProgressBar1.Visible = False
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
         pnlPaper.Width = 1058
         lblReportTitle.Text = GetReportTitle()
     End Sub
@@ -289,7 +286,7 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub imgList_MouseLeave(sender As Object, e As System.EventArgs) Handles imgList.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub imgActions_MouseHover(sender As Object, e As System.EventArgs) Handles imgActions.MouseHover
@@ -297,7 +294,7 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub imgActions_MouseLeave(sender As Object, e As System.EventArgs) Handles imgActions.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub imgReports_MouseHover(sender As Object, e As System.EventArgs) Handles imgReports.MouseHover
@@ -305,7 +302,7 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub imgReports_MouseLeave(sender As Object, e As System.EventArgs) Handles imgReports.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub imgColours_MouseHover(sender As Object, e As System.EventArgs) Handles imgColours.MouseHover
@@ -313,7 +310,7 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub imgColours_MouseLeave(sender As Object, e As System.EventArgs) Handles imgColours.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub imgEntry_MouseHover(sender As System.Object, e As System.EventArgs) Handles imgEntry.MouseHover
@@ -321,7 +318,7 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub imgEntry_MouseLeave(sender As System.Object, e As System.EventArgs) Handles imgEntry.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Function SelectedWhichIndex() As Integer
@@ -343,7 +340,7 @@ Partial Public Class frmParent
     End Function
 
     Private Sub cboWhat_Enter(sender As System.Object, e As System.EventArgs) Handles cboWhat.Enter
-        ToolStripStatusLabel1.Text = "WHAT specific account the transaction belongs to".ToString
+        ToolStripStatusLabel1.Text = "WHAT specific account the transaction belongs to"
         If SelectedWhich() = "" Then
             MsgBox("Please first select a WHICH option!", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "SimlifY")
         End If
@@ -351,27 +348,27 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub cboWhat_MouseHover(sender As System.Object, e As System.EventArgs) Handles cboWhat.MouseHover
-        ToolStripStatusLabel1.Text = "WHAT specific account the transaction belongs to".ToString
+        ToolStripStatusLabel1.Text = "WHAT specific account the transaction belongs to"
     End Sub
 
     Private Sub cboWhat_MouseLeave(sender As System.Object, e As System.EventArgs) Handles cboWhat.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub cboReportFrequency_MouseHover(sender As System.Object, e As System.EventArgs) Handles cboReportFrequency.MouseHover
-        ToolStripStatusLabel1.Text = "Select the reporting frequency".ToString
+        ToolStripStatusLabel1.Text = "Select the reporting frequency"
     End Sub
 
     Private Sub cboReportFrequency_MouseLeave(sender As System.Object, e As System.EventArgs) Handles cboReportFrequency.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub pnlWhich_MouseHover(sender As System.Object, e As System.EventArgs) Handles pnlWhich.MouseHover
-        ToolStripStatusLabel1.Text = "Choose WHICH aspect of your business.".ToString
+        ToolStripStatusLabel1.Text = "Choose WHICH aspect of your business."
     End Sub
 
     Private Sub pnlWhich_MouseLeave(sender As System.Object, e As System.EventArgs) Handles pnlWhich.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub txtWhen_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtWhen.KeyDown
@@ -399,11 +396,11 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub dtPicker_MouseHover(sender As Object, e As System.EventArgs) Handles dtPicker.MouseHover
-        ToolStripStatusLabel1.Text = "Clik to select transaction date.".ToString
+        ToolStripStatusLabel1.Text = "Clik to select transaction date."
     End Sub
 
     Private Sub dtPicker_MouseLeave(sender As Object, e As System.EventArgs) Handles dtPicker.MouseLeave
-        ToolStripStatusLabel1.Text = "".ToString
+        ToolStripStatusLabel1.Text = ""
     End Sub
 
     Private Sub dtPicker_ValueChanged(sender As System.Object, e As System.EventArgs) Handles dtPicker.ValueChanged

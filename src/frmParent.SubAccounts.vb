@@ -327,11 +327,11 @@ Partial Public Class frmParent
             For RowCntr = 0 To .Items.Count - 1
                 lvwItem = .Items.Item(RowCntr)
                 If RowCntr Mod 2 = 0 Then
-                    lvwItem.ForeColor = System.Drawing.ColorTranslator.FromOle(Int(AppColour1))
-                    lvwItem.BackColor = System.Drawing.ColorTranslator.FromOle(Int(AppColour4))
+                    lvwItem.ForeColor = System.Drawing.ColorTranslator.FromOle(AppColour1)
+                    lvwItem.BackColor = System.Drawing.ColorTranslator.FromOle(AppColour4)
                 Else
-                    lvwItem.ForeColor = System.Drawing.ColorTranslator.FromOle(Int(AppColour1))
-                    lvwItem.BackColor = System.Drawing.ColorTranslator.FromOle(Int(AppColour5))
+                    lvwItem.ForeColor = System.Drawing.ColorTranslator.FromOle(AppColour1)
+                    lvwItem.BackColor = System.Drawing.ColorTranslator.FromOle(AppColour5)
                 End If
             Next
 
