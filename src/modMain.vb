@@ -49,80 +49,70 @@ Module modMain
     End Class
 
     Sub UpdateSetUpDetails()
-        Dim y As Excel.Names
-        Dim IntNow As Long
+        Dim lNewEntityNo As Long
 
-        Dim myInt As Integer
+        Dim iInitialisationDate As Integer
 
-        y = AppNames
-
-        y.Item("i_ENTITY_DISPLAY_NAME").RefersToRange.Value = suBusinessName
-        y.Item("StructureOption").RefersToRange.Value = suBusinessStructure
-        y.Item("Business_Type").RefersToRange.Value = suBusinessType
-        y.Item("REPORT_MAILING_ADDRESS").RefersToRange.Value = suMailingAddress
+        AppNames.Item("i_ENTITY_DISPLAY_NAME").RefersToRange.Value = suBusinessName
+        AppNames.Item("StructureOption").RefersToRange.Value = suBusinessStructure
+        AppNames.Item("Business_Type").RefersToRange.Value = suBusinessType
+        AppNames.Item("REPORT_MAILING_ADDRESS").RefersToRange.Value = suMailingAddress
 
         'If the workbook is new, clear all sample records and generate brand new id entity
-        If y.Item("i_ENTITY_ID").RefersToRange.Value Like "Z987*" Then
+        If AppNames.Item("i_ENTITY_ID").RefersToRange.Value Like "Z987*" Then
             'Generate new entity id
-            IntNow = Int((Rnd * 100000000) + 1)
-            y.Item("i_ENTITY_ID").RefersToRange.Value = "A" & IntNow
+            lNewEntityNo = Int((Rnd * 100000000) + 1)
+            AppNames.Item("i_ENTITY_ID").RefersToRange.Value = "A" & lNewEntityNo
 
-            myInt = 0
+            iInitialisationDate = AppFunction.EoMonth(Now, -2)
 
-            myInt = AppFunction.EoMonth(Now, -2)
+            AppNames.Item("InitialisationDate").RefersToRange.Value = iInitialisationDate
 
-            y.Item("InitialisationDate").RefersToRange.Value = myInt
-
-            y.Item("startdate").RefersToRange.Value = myInt + 1
+            AppNames.Item("startdate").RefersToRange.Value = iInitialisationDate + 1
 
             'Empty all sample records
             ClearSampleRecords()
         End If
 
-        y = Nothing
-
     End Sub
 
     Sub UpdateAppPasswords()
-        Dim u1 As String
+        Dim u1Password As String
         Dim u1Name As String
-        Dim u2 As String
+        Dim u2Password As String
         Dim u2Name As String
-        Dim u3 As String
+        Dim u3Password As String
         Dim u3Name As String
 
-        Dim oldu1 As String
+        Dim oldu1Password As String
         Dim oldu1Name As String
-        Dim oldu2 As String
+        Dim oldu2Password As String
         Dim oldu2Name As String
-        Dim oldu3 As String
+        Dim oldu3Password As String
         Dim oldu3Name As String
 
-        Dim y As Excel.Names
-        y = AppNames
+        u1Name = AppNames.Item("User1Name").RefersToRange.Value
+        u1Password = AppNames.Item("User1Password").RefersToRange.Value
 
-        u1Name = y.Item("User1Name").RefersToRange.Value
-        u1 = y.Item("User1Password").RefersToRange.Value
+        u2Name = AppNames.Item("User2Name").RefersToRange.Value
+        u2Password = AppNames.Item("User2Password").RefersToRange.Value
 
-        u2Name = y.Item("User2Name").RefersToRange.Value
-        u2 = y.Item("User2Password").RefersToRange.Value
-
-        u3Name = y.Item("User3Name").RefersToRange.Value
-        u3 = y.Item("User3Password").RefersToRange.Value
+        u3Name = AppNames.Item("User3Name").RefersToRange.Value
+        u3Password = AppNames.Item("User3Password").RefersToRange.Value
 
         '===================================================================================================================
 
         If Trim(suUsr1) <> "" And suUsr1 <> u1Name And u1Name = "1" Then
-            y.Item("User1Name").RefersToRange.Value = suUsr1
-            y.Item("User1Password").RefersToRange.Value = suPwd1
+            AppNames.Item("User1Name").RefersToRange.Value = suUsr1
+            AppNames.Item("User1Password").RefersToRange.Value = suPwd1
         ElseIf Trim(suUsr1) <> "" And u1Name <> "1" Then
             'get the old password and name
             oldu1Name = InputBox("Please enter the old username1", "SollaVex-SAApp") 'u1Name
-            oldu1 = InputBox("Please enter the old password for user1", "SollaVex-SAApp") 'u1
+            oldu1Password = InputBox("Please enter the old password for user1", "SollaVex-SAApp") 'u1Password
 
-            If u1Name = oldu1Name And u1 = oldu1 Then
-                y.Item("User1Name").RefersToRange.Value = suUsr1
-                y.Item("User1Password").RefersToRange.Value = suPwd1
+            If u1Name = oldu1Name And u1Password = oldu1Password Then
+                AppNames.Item("User1Name").RefersToRange.Value = suUsr1
+                AppNames.Item("User1Password").RefersToRange.Value = suPwd1
             Else
                 MsgBox("The old user1 name or password you entered is incorrect. User1 access will not be updated.", MsgBoxStyle.Critical, "SollaVex-SAApp")
             End If
@@ -130,16 +120,16 @@ Module modMain
         End If
         '=================================================================================================================
         If Trim(suUsr2) <> "" And suUsr2 <> u2Name And u2Name = "2" Then
-            y.Item("User2Name").RefersToRange.Value = suUsr2
-            y.Item("User2Password").RefersToRange.Value = suPwd2
+            AppNames.Item("User2Name").RefersToRange.Value = suUsr2
+            AppNames.Item("User2Password").RefersToRange.Value = suPwd2
         ElseIf Trim(suUsr2) <> "" And u2Name <> "2" Then
             'get the old password and name
             oldu2Name = InputBox("Please enter the old username2", "SollaVex-SAApp") 'u2Name
-            oldu2 = InputBox("Please enter the old password for user2", "SollaVex-SAApp") 'u2
+            oldu2Password = InputBox("Please enter the old password for user2", "SollaVex-SAApp") 'u2Password
 
-            If u2Name = oldu2Name And u2 = oldu2 Then
-                y.Item("User2Name").RefersToRange.Value = suUsr2
-                y.Item("User2Password").RefersToRange.Value = suPwd2
+            If u2Name = oldu2Name And u2Password = oldu2Password Then
+                AppNames.Item("User2Name").RefersToRange.Value = suUsr2
+                AppNames.Item("User2Password").RefersToRange.Value = suPwd2
             Else
                 MsgBox("The old user2 name or password you entered is incorrect. User2 access will not be updated.", MsgBoxStyle.Critical, "SollaVex-SAApp")
             End If
@@ -148,23 +138,22 @@ Module modMain
 
         '=================================================================================================================
         If Trim(suUsr3) <> "" And suUsr3 <> u3Name And u3Name = "3" Then
-            y.Item("User3Name").RefersToRange.Value = suUsr3
-            y.Item("User3Password").RefersToRange.Value = suPwd3
+            AppNames.Item("User3Name").RefersToRange.Value = suUsr3
+            AppNames.Item("User3Password").RefersToRange.Value = suPwd3
         ElseIf Trim(suUsr3) <> "" And u3Name <> "3" Then
             'get the old password and name
             oldu3Name = InputBox("Please enter the old username3", "SollaVex-SAApp") 'u3Name
-            oldu3 = InputBox("Please enter the old password for user3", "SollaVex-SAApp") 'u3
+            oldu3Password = InputBox("Please enter the old password for user3", "SollaVex-SAApp") 'u3Password
 
-            If u3Name = oldu3Name And u3 = oldu3 Then
-                y.Item("User3Name").RefersToRange.Value = suUsr3
-                y.Item("User3Password").RefersToRange.Value = suPwd3
+            If u3Name = oldu3Name And u3Password = oldu3Password Then
+                AppNames.Item("User3Name").RefersToRange.Value = suUsr3
+                AppNames.Item("User3Password").RefersToRange.Value = suPwd3
             Else
                 MsgBox("The old user3 name or password you entered is incorrect. User3 access will not be updated.", MsgBoxStyle.Critical, "SollaVex-SAApp")
             End If
 
         End If
 
-        y = Nothing
         simplifY.Save()
     End Sub
 
@@ -202,16 +191,14 @@ Module modMain
         Dim createAccess2 As Boolean = False
         Dim createAccess3 As Boolean = False
 
-        Dim y As Excel.Names
-        y = AppNames
-        User1Name = y.Item("User1Name").RefersToRange.Value
-        User1Password = y.Item("User1Password").RefersToRange.Value
+        User1Name = AppNames.Item("User1Name").RefersToRange.Value
+        User1Password = AppNames.Item("User1Password").RefersToRange.Value
 
-        User2Name = y.Item("User2Name").RefersToRange.Value
-        User2Password = y.Item("User2Password").RefersToRange.Value
+        User2Name = AppNames.Item("User2Name").RefersToRange.Value
+        User2Password = AppNames.Item("User2Password").RefersToRange.Value
 
-        User3Name = y.Item("User3Name").RefersToRange.Value
-        User3Password = y.Item("User3Password").RefersToRange.Value
+        User3Name = AppNames.Item("User3Name").RefersToRange.Value
+        User3Password = AppNames.Item("User3Password").RefersToRange.Value
 
         If Len(oldUser1Name) > 0 Then
             createAccess1 = (oldUser1Name = User1Name And oldUser1Password = User1Password)
@@ -226,8 +213,8 @@ Module modMain
         End If
         '======================
         If createAccess1 Then
-            y.Item("User1Name").RefersToRange.Value = frmSetUp.txtUserName1.Text 'newUser1Name
-            y.Item("User1Password").RefersToRange.Value = frmSetUp.txtUserPassword1.Text 'newUser1Password
+            AppNames.Item("User1Name").RefersToRange.Value = frmSetUp.txtUserName1.Text 'newUser1Name
+            AppNames.Item("User1Password").RefersToRange.Value = frmSetUp.txtUserPassword1.Text 'newUser1Password
         Else
             If Len(oldUser1Name) > 0 Then
                 MsgBox("The old user name or password you entered is not correct. Username1 and Password1 have not been changed.", MsgBoxStyle.Critical, "SimplifY")
@@ -235,8 +222,8 @@ Module modMain
         End If
         '======================
         If createAccess2 Then
-            y.Item("User2Name").RefersToRange.Value = frmSetUp.txtUserName2.Text 'newUser2Name
-            y.Item("User2Password").RefersToRange.Value = frmSetUp.txtUserPassword2.Text 'newUser2Password
+            AppNames.Item("User2Name").RefersToRange.Value = frmSetUp.txtUserName2.Text 'newUser2Name
+            AppNames.Item("User2Password").RefersToRange.Value = frmSetUp.txtUserPassword2.Text 'newUser2Password
         Else
             If Len(oldUser2Name) > 0 Then
                 MsgBox("The old user name or password you entered is not correct. Username2 and Password2 have not been changed.", MsgBoxStyle.Critical, "SimplifY")
@@ -244,8 +231,8 @@ Module modMain
         End If
         '=======================
         If createAccess3 Then
-            y.Item("User3Name").RefersToRange.Value = frmSetUp.txtUserName3.Text
-            y.Item("User3Password").RefersToRange.Value = frmSetUp.txtUserPassword3.Text
+            AppNames.Item("User3Name").RefersToRange.Value = frmSetUp.txtUserName3.Text
+            AppNames.Item("User3Password").RefersToRange.Value = frmSetUp.txtUserPassword3.Text
         Else
             If Len(oldUser3Name) > 0 Then
                 MsgBox("The old user name or password you entered is not correct. Username3 and Password3 have not been changed.", MsgBoxStyle.Critical, "SimplifY")
@@ -253,7 +240,6 @@ Module modMain
         End If
         '=======================
 
-        y = Nothing
         simplifY.Save()
     End Sub
 
