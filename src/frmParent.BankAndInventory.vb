@@ -95,7 +95,7 @@ Partial Public Class frmParent
 
   Sub DoBankReconciliation()
     'The user is about to view the bank report. Given that the yearend process recognises non-cash items such as depreciation and other accruals etc the bank balance in the actual banks books can be plucked from the cash flow statement
-    Dim dblBnkRecBankBalance, dblBnkRecBankCharges, dblBnkRecInterestExpense, dblBnkRecInterestIncome, dblBnkRecUnpresentedCheques, dblBnkRecUncreditedLodgements As String
+    Dim strBnkRecBankBalance, strBnkRecBankCharges, strBnkRecInterestExpense, strBnkRecInterestIncome, strBnkRecUnpresentedCheques, strBnkRecUncreditedLodgements As String
     With AppNames
       .Item("bnkrecInterest_Income").RefersToRange.value = 0
       .Item("bnkrecInterest_Expense").RefersToRange.value = 0
@@ -104,21 +104,21 @@ Partial Public Class frmParent
       .Item("bnkrecUnpresentedCheques").RefersToRange.value = 0
       .Item("bnkrecBankBalance").RefersToRange.value = 0
       'Now let the user overwrite the synthetic values.
-      dblBnkRecUncreditedLodgements = InputBox("Please enter the total value of all/any lodgements made to your bank account which you have not yet recorded in your books", "SollaVex-SAApp", 0)
-      dblBnkRecUnpresentedCheques = InputBox("Please enter the total amount of cheques you have issued but have not yet been presented to your bank.", "SollaVex-SAApp", 0)
-      dblBnkRecBankCharges = InputBox("Please enter the total amount of bank charges if any, in your bank statement.", "SollaVex-SAApp", 0)
-      dblBnkRecInterestExpense = InputBox("Please enter the total amount of interest if any, charged by the bank.", "SollaVex-SAApp", 0)
-      dblBnkRecInterestIncome = InputBox("Please enter the total amount of interest income if any, paid by the bank.", "SollaVex-SAApp", 0)
-      dblBnkRecBankBalance = InputBox("Please enter bank account balance per your bank statement.", "SollaVex-SAApp", 0)
+      strBnkRecUncreditedLodgements = InputBox("Please enter the total value of all/any lodgements made to your bank account which you have not yet recorded in your books", "SollaVex-SAApp", 0)
+      strBnkRecUnpresentedCheques = InputBox("Please enter the total amount of cheques you have issued but have not yet been presented to your bank.", "SollaVex-SAApp", 0)
+      strBnkRecBankCharges = InputBox("Please enter the total amount of bank charges if any, in your bank statement.", "SollaVex-SAApp", 0)
+      strBnkRecInterestExpense = InputBox("Please enter the total amount of interest if any, charged by the bank.", "SollaVex-SAApp", 0)
+      strBnkRecInterestIncome = InputBox("Please enter the total amount of interest income if any, paid by the bank.", "SollaVex-SAApp", 0)
+      strBnkRecBankBalance = InputBox("Please enter bank account balance per your bank statement.", "SollaVex-SAApp", 0)
 
       ' The entries are written as text, and all six cells are overwritten whether or not the user
       ' changed a value.
-      .Item("bnkrecUncreditedLodgements").RefersToRange.value = dblBnkRecUncreditedLodgements
-      .Item("bnkrecBank_Charges").RefersToRange.value = dblBnkRecBankCharges
-      .Item("bnkrecInterest_Expense").RefersToRange.value = dblBnkRecInterestExpense
-      .Item("bnkrecInterest_Income").RefersToRange.value = dblBnkRecInterestIncome
-      .Item("bnkrecUnpresentedCheques").RefersToRange.value = dblBnkRecUnpresentedCheques
-      .Item("bnkrecBankBalance").RefersToRange.value = dblBnkRecBankBalance
+      .Item("bnkrecUncreditedLodgements").RefersToRange.value = strBnkRecUncreditedLodgements
+      .Item("bnkrecBank_Charges").RefersToRange.value = strBnkRecBankCharges
+      .Item("bnkrecInterest_Expense").RefersToRange.value = strBnkRecInterestExpense
+      .Item("bnkrecInterest_Income").RefersToRange.value = strBnkRecInterestIncome
+      .Item("bnkrecUnpresentedCheques").RefersToRange.value = strBnkRecUnpresentedCheques
+      .Item("bnkrecBankBalance").RefersToRange.value = strBnkRecBankBalance
     End With
     MsgBox("Please ensure you record any reconciliation UncreditedLodgements,Bank_Charges,Interest_Expense or Interest_Income items that have not been recorded in SollaVex-SAApp. ")
   End Sub
@@ -133,7 +133,7 @@ Partial Public Class frmParent
     ' top. With 40 dates, posting starts at row 41 of the range.
     Dim LstRw = AppFunction.CountA(AppNames.Item("j_TRANSACTION_DATE").RefersToRange)
     ' The rows below are written relative to this first empty row.
-    Dim ws As Object = AppNames.Item("j_TRANSACTION_DATE").RefersToRange.Rows(LstRw + 1)
+    Dim rgJRecord As Object = AppNames.Item("j_TRANSACTION_DATE").RefersToRange.Rows(LstRw + 1)
     ReDim arrValue(2), arrNames(2)
     arrValue(0) = dblBnkRecBankCharges
     arrValue(1) = dblBnkRecInterestExpense
@@ -146,7 +146,7 @@ Partial Public Class frmParent
 
     For RowCntr = LBound(arrValue) To UBound(arrValue)
       'now transfer the values to the journal
-      With ws
+      With rgJRecord
         .Cells(RowCntr + 1, 0).value = AppNames.Item("AppID").RefersToRange.value
         .Cells(RowCntr + 1, 1).value = AppNames.Item("enddate").RefersToRange.value
         ' Mid from character 7 drops the six-letter "bnkrec" prefix, so "bnkrecBank_Charges"
@@ -172,23 +172,23 @@ Partial Public Class frmParent
 
   Sub TrackInventory()
     'The user is about to view the Inventory report. However he/she is viewing the inventory report for the first time. Ask them to key in the stock balances so far.
-    Dim dblInv_FinshedGoodsBal, dblInv_WIPBal As String
+    Dim strInv_FinishedGoodsBal, strInv_WIPBal As String
     With AppNames
       .Item("WorkInProgress_Balance").RefersToRange.value = 0
       .Item("FinishedGoods_Balance").RefersToRange.value = 0
 
       'Now let the user overwrite the synthetic values.
-      dblInv_WIPBal = InputBox("Please enter your Work In Progress Stock Balance", "SollaVex-SAApp - Inventory Tracker", 0)
-      dblInv_FinshedGoodsBal = InputBox("Please enter your Finished Goods Stock Balance", "SollaVex-SAApp - Inventory Tracker", 0)
+      strInv_WIPBal = InputBox("Please enter your Work In Progress Stock Balance", "SollaVex-SAApp - Inventory Tracker", 0)
+      strInv_FinishedGoodsBal = InputBox("Please enter your Finished Goods Stock Balance", "SollaVex-SAApp - Inventory Tracker", 0)
       ' A cancelled or non-numeric balance posts nothing.
-      If Not IsNumeric(dblInv_WIPBal) Or Not IsNumeric(dblInv_FinshedGoodsBal) Then
+      If Not IsNumeric(strInv_WIPBal) Or Not IsNumeric(strInv_FinishedGoodsBal) Then
         MsgBox("Both stock balances must contain numbers", MsgBoxStyle.Critical, "SollaVex-SAApp - Inventory Tracker")
         Exit Sub
       End If
-      AppNames.Item("WorkInProgress_Balance").RefersToRange.value = dblInv_WIPBal
-      AppNames.Item("FinishedGoods_Balance").RefersToRange.value = dblInv_FinshedGoodsBal
+      AppNames.Item("WorkInProgress_Balance").RefersToRange.value = strInv_WIPBal
+      AppNames.Item("FinishedGoods_Balance").RefersToRange.value = strInv_FinishedGoodsBal
       'create journal entries with these two balances.
-      UpdateInventoryJournals(dblInv_WIPBal, dblInv_FinshedGoodsBal)
+      UpdateInventoryJournals(strInv_WIPBal, strInv_FinishedGoodsBal)
     End With
 
   End Sub

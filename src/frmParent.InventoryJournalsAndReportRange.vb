@@ -12,13 +12,13 @@ Partial Public Class frmParent
         ' date column has no gaps.
         Dim dblRowCNT As Double = AppFunction.CountA(AppNames.Item("j_TRANSACTION_DATE").RefersToRange)
         Dim oRngJRecord As excel.Range = AppNames.Item("j_TRANSACTION_DATE").RefersToRange.Rows(dblRowCNT + 1)
-        Dim arrStr() As Object = {dblWrkPrg, dblFinGds}
+        Dim arrBalances() As Object = {dblWrkPrg, dblFinGds}
 
-        For RowCntr = LBound(arrStr) To UBound(arrStr)
+        For RowCntr = LBound(arrBalances) To UBound(arrBalances)
 
             ' Zero balances are skipped, and i advances only when a row is written, so a lone
             ' finished-goods entry takes the first free row.
-            If arrStr(RowCntr) <> 0 Then
+            If arrBalances(RowCntr) <> 0 Then
 
                 With oRngJRecord
                     ' Columns are relative to the date column: 0 and -1 lie one and two columns to
@@ -26,15 +26,15 @@ Partial Public Class frmParent
                     .Cells(i + 1, -1).Value = oRngJRecord.Cells(i + 1, -1).row - 1
                     .Cells(i + 1, 0).Value = AppNames.Item("i_ENTITY_ID").RefersToRange.Value
                     .Cells(i + 1, 1).Value = AppNames.Item("enddate").RefersToRange.Value
-                    .Cells(i + 1, 2).Value = IIf(RowCntr = LBound(arrStr), "Work In Progress Balance",
+                    .Cells(i + 1, 2).Value = IIf(RowCntr = LBound(arrBalances), "Work In Progress Balance",
                                                  "Finished Goods Balance")
                     .Cells(i + 1, 3).Value = "Inventory Tracking"
-                    .Cells(i + 1, 4).Value = arrStr(RowCntr)
+                    .Cells(i + 1, 4).Value = arrBalances(RowCntr)
                     .Cells(i + 1, 5).Value = "Stocks & Inventory"
-                    .Cells(i + 1, 6).Value = "Stocks In Hand - " & IIf(RowCntr = LBound(arrStr),
+                    .Cells(i + 1, 6).Value = "Stocks In Hand - " & IIf(RowCntr = LBound(arrBalances),
                                                                        "Work In Progress", "Finished Goods")
                     .Cells(i + 1, 7).Value = "Stock Expensed"
-                    .Cells(i + 1, 8).Value = IIf(RowCntr = LBound(arrStr), 250000, 260000)
+                    .Cells(i + 1, 8).Value = IIf(RowCntr = LBound(arrBalances), 250000, 260000)
                     .Cells(i + 1, 9).Value = 910000
                     .Cells(i + 1, 10).Value = Now
                     ' The formula is evaluated in this row and then overwritten with its result,

@@ -9,8 +9,8 @@ Partial Public Class frmParent
     Inherits System.Windows.Forms.Form
 
     Public Sub LoadReport()
-        Dim x As Boolean, bPrint As Boolean
-        Dim [cType] As String, xRange As String
+        Dim bFXLoans As Boolean, bLeftAlign As Boolean
+        Dim sRowType As String, xRange As String
         With lvwPaper
             .Clear()
             .Width = 1046
@@ -37,21 +37,21 @@ Partial Public Class frmParent
                 xRange = Split(xRange, "!", ,)(1)
             End If
             For ColCntr = 1 To SelectedReportRange.Columns.Count
-                bPrint = False
+                bLeftAlign = False
                 'date columns
                 If (UCase(xRange) = "XTRIALBALANCE" And (ColCntr <> 5)) Or (UCase(xRange) = "XTRIALBALANCE" And (ColCntr <> 8)) Or (UCase(xRange) <> "XTRIALBALANCE") Then
-                    bPrint = (InStr("XBALANCESHEET XPROFITNLOSS XCASHFLOW ", xRange) > 0 And (ColCntr = 1 Or ColCntr = 4))
-                    bPrint = bPrint Or (ColCntr = 2 And UCase(xRange) = "XTRIALBALANCE")
-                    bPrint = bPrint Or (ColCntr <= 2 And UCase(xRange) = "XBANKRECONCILIATION") Or (ColCntr = 3 And UCase(xRange) = "XFIXEDASSETSSUMMARY")
+                    bLeftAlign = (InStr("XBALANCESHEET XPROFITNLOSS XCASHFLOW ", xRange) > 0 And (ColCntr = 1 Or ColCntr = 4))
+                    bLeftAlign = bLeftAlign Or (ColCntr = 2 And UCase(xRange) = "XTRIALBALANCE")
+                    bLeftAlign = bLeftAlign Or (ColCntr <= 2 And UCase(xRange) = "XBANKRECONCILIATION") Or (ColCntr = 3 And UCase(xRange) = "XFIXEDASSETSSUMMARY")
                     ' Row 0 of a range is the row just above it in Excel, so headers are read from
                     ' outside the named report range.
                     If Len(SelectedReportRange.Cells(0, ColCntr).value) > 0 Then
                         If IsDate(SelectedReportRange.Cells(0, ColCntr).value) Then
                             ' The width of 10 is temporary. Every column is resized once all rows
                             ' are loaded.
-                            .Columns.Add(Format(SelectedReportRange.Cells(0, ColCntr).value, "MMM d yyyy"), 10, IIf(bPrint = True, HorizontalAlignment.Left, HorizontalAlignment.Right))
+                            .Columns.Add(Format(SelectedReportRange.Cells(0, ColCntr).value, "MMM d yyyy"), 10, IIf(bLeftAlign, HorizontalAlignment.Left, HorizontalAlignment.Right))
                         Else
-                            .Columns.Add(CStr(SelectedReportRange.Cells(0, ColCntr).value), 10, IIf(bPrint = True, HorizontalAlignment.Left, HorizontalAlignment.Right))
+                            .Columns.Add(CStr(SelectedReportRange.Cells(0, ColCntr).value), 10, IIf(bLeftAlign, HorizontalAlignment.Left, HorizontalAlignment.Right))
                         End If
                     Else
                         .Columns.Add("")
@@ -107,31 +107,31 @@ Partial Public Class frmParent
                                     ' Without this, the per-subitem colours and fonts set below
                                     ' are ignored and the item's style is used instead.
                                     lvwItem.UseItemStyleForSubItems = False
-                                    [cType] = ""
+                                    sRowType = ""
                                     ' Offsetting cell ColCntr by -ColCntr lands one column left of
                                     ' the range's first column. For example, ColCntr = 3 steps
                                     ' back 3 columns from the third column. That column holds the
                                     ' row type code.
-                                    [cType] = rgThis.Cells(1, ColCntr).offset(columnoffset:=-ColCntr).value
+                                    sRowType = rgThis.Cells(1, ColCntr).offset(columnoffset:=-ColCntr).value
                                     If cboReports.Text = "Financial Ratios" Then
-                                        If [cType] = "P" Then
+                                        If sRowType = "P" Then
                                             lvwItem.SubItems.Add(Format(rgThis.Cells(1, ColCntr).value, "#.#0%"))
-                                        ElseIf [cType] = "D" Then
+                                        ElseIf sRowType = "D" Then
                                             lvwItem.SubItems.Add(Format(rgThis.Cells(1, ColCntr).value, "##,##0.00"))
                                         End If
                                     Else
                                         lvwItem.SubItems.Add(Format(rgThis.Cells(1, ColCntr).value, ReportColumnFormat(ColCntr)))
                                     End If
 
-                                    [cType] = ""
-                                    [cType] = rgThis.Cells(1, ColCntr).offset(columnoffset:=-ColCntr).value
-                                    If [cType] = "S" Then
+                                    sRowType = ""
+                                    sRowType = rgThis.Cells(1, ColCntr).offset(columnoffset:=-ColCntr).value
+                                    If sRowType = "S" Then
                                         ' Excel colours are OLE colour integers, so they are
                                         ' converted rather than used as ARGB.
                                         lvwItem.SubItems(ColCntr - 1).ForeColor = ColorTranslator.FromOle(AppColour2)
                                         lvwItem.SubItems(ColCntr - 1).Font = New System.Drawing.Font(.Font, FontStyle.Bold)
                                         lvwItem.SubItems(ColCntr - 1).BackColor = ColorTranslator.FromOle(AppColour3)
-                                    ElseIf [cType] = "T" Then
+                                    ElseIf sRowType = "T" Then
                                         lvwItem.SubItems(ColCntr - 1).BackColor = ColorTranslator.FromOle(AppColour2)
                                         lvwItem.SubItems(ColCntr - 1).ForeColor = Color.White
                                         lvwItem.SubItems(ColCntr - 1).Font = New System.Drawing.Font(.Font, FontStyle.Bold)
@@ -169,17 +169,17 @@ SkipLineI:    'So we can skip blank lines in TB & FAS
             .EndUpdate()
         End With
 
-        ' If the name is missing or the sum fails, x stays False and the currency controls are
-        ' hidden.
+        ' If the name is missing or the sum fails, bFXLoans stays False and the currency controls
+        ' are hidden.
         On Error Resume Next
-        x = AppFunction.Sum(AppNames.Item("Balances_Foreign_Currency_Loans").RefersToRange) > 0
+        bFXLoans = AppFunction.Sum(AppNames.Item("Balances_Foreign_Currency_Loans").RefersToRange) > 0
         On Error GoTo 0
 
-        cboCurrencies.Visible = x
+        cboCurrencies.Visible = bFXLoans
         ' Assumes the currency list has at least one entry.
         cboCurrencies.SelectedIndex = 0
-        txtFXRate.Visible = x
-        lblCurrencyRate.Visible = x
+        txtFXRate.Visible = bFXLoans
+        lblCurrencyRate.Visible = bFXLoans
         ProgressBar1.Visible = False
         ToolStripStatusLabel1.Text = ""
 
