@@ -68,13 +68,13 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property WorksheetFunction As New WorksheetFunction
 
         Public Sub Calculate()
-            For Each b In Workbooks.Open_
+            For Each b In Workbooks.OpenBooks
                 b.Changed()
             Next
         End Sub
 
         Public Sub Quit()
-            Workbooks.Open_.Clear()
+            Workbooks.OpenBooks.Clear()
         End Sub
 
         Public Function Intersect(Arg1 As Range, Arg2 As Range, ParamArray Args() As Range) As Range
@@ -98,7 +98,7 @@ Namespace Microsoft.Office.Interop.Excel
     End Class
 
     Public Class Workbooks
-        Friend Open_ As New List(Of Workbook)
+        Friend OpenBooks As New List(Of Workbook)
 
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing, Optional [ReadOnly] As Object = Nothing,
                              Optional Format As Object = Nothing, Optional Password As Object = Nothing) As Workbook
@@ -108,7 +108,7 @@ Namespace Microsoft.Office.Interop.Excel
                 b.Book = New XSSFWorkbook(s)
             End Using
             b.Eval = b.Book.GetCreationHelper().CreateFormulaEvaluator()
-            Open_.Add(b)
+            OpenBooks.Add(b)
             Return b
         End Function
 
@@ -286,7 +286,7 @@ Namespace Microsoft.Office.Interop.Excel
             Book = b : Sheet = s : R1 = row1 : C1 = col1 : R2 = row2 : C2 = col2 : Mode = m
         End Sub
 
-        Private Function Sub_(row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer) As Range
+        Private Function SubRange(row1 As Integer, col1 As Integer, row2 As Integer, col2 As Integer) As Range
             Return New Range(Book, Sheet, row1, col1, row2, col2)
         End Function
 
@@ -331,12 +331,12 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
         Public ReadOnly Property EntireRow As Range
             Get
-                Return Sub_(R1, 0, R2, 16383)
+                Return SubRange(R1, 0, R2, 16383)
             End Get
         End Property
         Public ReadOnly Property EntireColumn As Range
             Get
-                Return Sub_(0, C1, 1048575, C2)
+                Return SubRange(0, C1, 1048575, C2)
             End Get
         End Property
 
@@ -348,15 +348,15 @@ Namespace Microsoft.Office.Interop.Excel
                 Dim i = CInt(RowIndex)
                 If Given(ColumnIndex) Then
                     Dim r = R1 + i - 1, c = C1 + CInt(ColumnIndex) - 1
-                    Return Sub_(r, c, r, c)
+                    Return SubRange(r, c, r, c)
                 End If
                 Select Case Mode
-                    Case 1 : Return Sub_(R1 + i - 1, C1, R1 + i - 1, C2)
-                    Case 2 : Return Sub_(R1, C1 + i - 1, R2, C1 + i - 1)
+                    Case 1 : Return SubRange(R1 + i - 1, C1, R1 + i - 1, C2)
+                    Case 2 : Return SubRange(R1, C1 + i - 1, R2, C1 + i - 1)
                     Case Else
                         Dim w = C2 - C1 + 1
                         Dim r = R1 + (i - 1) \ w, c = C1 + (i - 1) Mod w
-                        Return Sub_(r, c, r, c)
+                        Return SubRange(r, c, r, c)
                 End Select
             End Get
             Set(value As Object)
@@ -366,26 +366,26 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Function Offset(Optional RowOffset As Object = Nothing, Optional ColumnOffset As Object = Nothing) As Range
             Dim dr = If(Given(RowOffset), CInt(RowOffset), 0), dc = If(Given(ColumnOffset), CInt(ColumnOffset), 0)
-            Return Sub_(R1 + dr, C1 + dc, R2 + dr, C2 + dc)
+            Return SubRange(R1 + dr, C1 + dc, R2 + dr, C2 + dc)
         End Function
 
         Public Function Resize(Optional RowSize As Object = Nothing, Optional ColumnSize As Object = Nothing) As Range
             Dim h = If(Given(RowSize), CInt(RowSize), R2 - R1 + 1), w = If(Given(ColumnSize), CInt(ColumnSize), C2 - C1 + 1)
-            Return Sub_(R1, C1, R1 + h - 1, C1 + w - 1)
+            Return SubRange(R1, C1, R1 + h - 1, C1 + w - 1)
         End Function
 
         ''' <summary>The block of non-empty cells around the range, bounded by empty rows and columns.</summary>
         Public ReadOnly Property CurrentRegion As Range
             Get
-                Dim a = R1, b = C1, c = R2, d = C2, grown = True
+                Dim top = R1, left = C1, bottom = R2, right = C2, grown = True
                 While grown
                     grown = False
-                    If a > 0 AndAlso AnyIn(a - 1, Math.Max(b - 1, 0), a - 1, d + 1) Then a -= 1 : grown = True
-                    If AnyIn(c + 1, Math.Max(b - 1, 0), c + 1, d + 1) Then c += 1 : grown = True
-                    If b > 0 AndAlso AnyIn(Math.Max(a - 1, 0), b - 1, c + 1, b - 1) Then b -= 1 : grown = True
-                    If AnyIn(Math.Max(a - 1, 0), d + 1, c + 1, d + 1) Then d += 1 : grown = True
+                    If top > 0 AndAlso AnyIn(top - 1, Math.Max(left - 1, 0), top - 1, right + 1) Then top -= 1 : grown = True
+                    If AnyIn(bottom + 1, Math.Max(left - 1, 0), bottom + 1, right + 1) Then bottom += 1 : grown = True
+                    If left > 0 AndAlso AnyIn(Math.Max(top - 1, 0), left - 1, bottom + 1, left - 1) Then left -= 1 : grown = True
+                    If AnyIn(Math.Max(top - 1, 0), right + 1, bottom + 1, right + 1) Then right += 1 : grown = True
                 End While
-                Return Sub_(a, b, c, d)
+                Return SubRange(top, left, bottom, right)
             End Get
         End Property
 
@@ -420,7 +420,7 @@ Namespace Microsoft.Office.Interop.Excel
                     r += dr : c += dc
                 Loop Until Peek(r, c) IsNot Nothing
             End If
-            Return Sub_(r, c, r, c)
+            Return SubRange(r, c, r, c)
         End Function
 
         ''' <summary>Searches the displayed values by rows, starting after the first cell and ending
@@ -434,7 +434,7 @@ Namespace Microsoft.Office.Interop.Excel
             For Each p In cellsInOrder
                 If Peek(p.Item1, p.Item2) Is Nothing Then Continue For
                 Dim t = TextOf(p.Item1, p.Item2).ToLowerInvariant()
-                If If(LastLookAt = XlLookAt.xlWhole, t = wanted, t.Contains(wanted)) Then Return Sub_(p.Item1, p.Item2, p.Item1, p.Item2)
+                If If(LastLookAt = XlLookAt.xlWhole, t = wanted, t.Contains(wanted)) Then Return SubRange(p.Item1, p.Item2, p.Item1, p.Item2)
             Next
             Return Nothing
         End Function
@@ -480,7 +480,7 @@ Namespace Microsoft.Office.Interop.Excel
                 If result(i) Is lines(i) Then Continue For
                 For j = 0 To across.Length - 1
                     Dim p = at(first + i, across(j))
-                    Sub_(p.Item1, p.Item2, p.Item1, p.Item2).Formula = result(i)(j)
+                    SubRange(p.Item1, p.Item2, p.Item1, p.Item2).Formula = result(i)(j)
                 Next
             Next
             Book.Changed()
