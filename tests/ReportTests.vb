@@ -1,6 +1,6 @@
 Imports Microsoft.Office.Interop
 
-''' <summary>Jobs 10 to 17: reports by period, inventory, bank reconciliation, rates, PDF, mail, print.</summary>
+''' <summary>Reports by period, inventory, bank reconciliation, rates, PDF, mail, print.</summary>
 Public Class ReportTests
     ''' <summary>Logs in and enters an opening balance pair, a sale in cash and rent from a bank.</summary>
     Friend Shared Function WithEntries() As frmParent
@@ -20,7 +20,7 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub Job10_ReportsAreComputedFromThePeriodsEntries()
+    Public Sub ReportsAreComputedFromThePeriodsEntries()
         Dim f = WithEntries()
         Enter(f, "optAssets", "Equipment", "300", "Cash")
         Show(f, "Year", "Trial Balance")
@@ -47,7 +47,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job11_NextAndPreviousMoveOnePeriodWithinTheBounds()
+    Public Sub NextAndPreviousMoveOnePeriodWithinTheBounds()
         Dim f = WithEntries()
         Show(f, "Month", "Trial Balance")
         Dim lastMonthEnd = New Date(Today.Year, Today.Month, 1).AddDays(-1)
@@ -65,7 +65,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job12_InventoryTrackerShowsAnItemAndPostsTheStockBalances()
+    Public Sub InventoryTrackerShowsAnItemAndPostsTheStockBalances()
         Dim f = WithEntries()
         Ctl(Of RadioButton)(f, "optAssets").Checked = True
         Type(f, "cboWhat", "Stocks & Inventory")
@@ -94,7 +94,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job13_BankReconciliationUsesTheAccountsBalanceAndTheSixFigures()
+    Public Sub BankReconciliationUsesTheAccountsBalanceAndTheSixFigures()
         Dim f = WithEntries()
         Show(f, "Year", "Bank Reconciliation")
         Assert.Equal({"Select Bank Account . . . . . .", "First Bank", "Go back to Reports"}, Items(f, "cboReports"))
@@ -108,7 +108,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job14_ExchangeRateLandsInItsCell()
+    Public Sub ExchangeRateLandsInItsCell()
         Dim f = WithEntries()
         Enter(f, "optFinance", "fx USD Loan", "10", "Cash")
         Show(f, "Year", "Balance Sheet")
@@ -128,7 +128,7 @@ Public Class ReportTests
     End Function
 
     <Fact>
-    Public Sub Job15_SaveWritesThePrintableReportsAsPdfOnTheDesktop()
+    Public Sub SaveWritesThePrintableReportsAsPdfOnTheDesktop()
         Dim f = WithEntries()
         Dim desktop = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         Dim before = Files(desktop, "SollaVex-SAApp Reports*.pdf")
@@ -146,7 +146,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job16_MailSendsThePdfToTheAddressGiven()
+    Public Sub MailSendsThePdfToTheAddressGiven()
         Dim f = WithEntries()
         Outlook.Application.OutboxFolder = IO.Path.Combine(IO.Path.GetTempPath(), "outbox-" & Guid.NewGuid().ToString("N"))
         Show(f, "Month", "Profit & Loss")
@@ -164,7 +164,7 @@ Public Class ReportTests
     End Sub
 
     <Fact>
-    Public Sub Job17_PrintSendsTheReportBlocksToThePrinter()
+    Public Sub PrintSendsTheReportBlocksToThePrinter()
         Dim f = WithEntries()
         Excel.Application.PrintFolder = IO.Path.Combine(IO.Path.GetTempPath(), "printer-" & Guid.NewGuid().ToString("N"))
         Show(f, "Year", "Cash Flow")

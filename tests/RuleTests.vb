@@ -1,6 +1,6 @@
 Imports Microsoft.Office.Interop
 
-''' <summary>The rules the jobs rest on: lists and sides, sorting, periods, IDs, palettes, SetUp, passwords.</summary>
+''' <summary>The rules the screens rest on: lists and sides, sorting, periods, IDs, palettes, SetUp, passwords.</summary>
 Public Class RuleTests
     Private Shared Function JournalRows(count As Integer) As List(Of Object())
         Dim journal = Saved().Names.Item("j_TRANSACTION_DATE").RefersToRange

@@ -1,9 +1,9 @@
 Imports Microsoft.Office.Interop
 
-''' <summary>Jobs 18 to 22: colours, SetUp, user passwords, exit and hints.</summary>
+''' <summary>Colours, SetUp, user passwords, exit and hints.</summary>
 Public Class ScreenTests
     <Fact>
-    Public Sub Job18_ColoursStepToTheNextPaletteAndBackOnTheDoubleClick()
+    Public Sub ColoursStepToTheNextPaletteAndBackOnTheDoubleClick()
         Dim f = Start()
         LogIn(f, "1", "1")
         Click(f, "imgColours")
@@ -22,7 +22,7 @@ Public Class ScreenTests
     End Function
 
     <Fact>
-    Public Sub Job19_SetUpWritesTheDetailsAndStartsTheSampleWorkbookAfresh()
+    Public Sub SetUpWritesTheDetailsAndStartsTheSampleWorkbookAfresh()
         Dim f = Start()
         Raise(Ctl(Of PictureBox)(f, "imgLogo"), "DoubleClick")
         Assert.Null(SetUpForm())
@@ -48,7 +48,7 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job20_PasswordsReplaceTheDefaultUserAndThenAskForTheOldOnes()
+    Public Sub PasswordsReplaceTheDefaultUserAndThenAskForTheOldOnes()
         Dim f = Start()
         LogIn(f, "1", "1")
         Raise(Ctl(Of PictureBox)(f, "imgLogo"), "DoubleClick")
@@ -79,7 +79,7 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job21_ExitSavesWhatWasEnteredAndCloses()
+    Public Sub ExitSavesWhatWasEnteredAndCloses()
         Dim f = Start()
         LogIn(f, "1", "1")
         Enter(f, "optSales", "Sales", "75", "Cash")
@@ -91,7 +91,7 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub Job22_HintsShowInTheStatusBarAndAPastDateIsColoured()
+    Public Sub HintsShowInTheStatusBarAndAPastDateIsColoured()
         Dim f = Start()
         Dim status = CType(Ctl(Of StatusStrip)(f, "StatusStrip1").Items(0), ToolStripStatusLabel)
         Raise(Ctl(Of TextBox)(f, "txtUserName"), "Enter")

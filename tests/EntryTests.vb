@@ -1,13 +1,13 @@
 Imports Microsoft.Office.Interop
 
-''' <summary>One test a job of jobs.md, each from the program's start on a fresh workbook.</summary>
-Public Class JobTests
+''' <summary>Start, login, entries, sub-accounts and the listing, each from the program's start on a fresh workbook.</summary>
+Public Class EntryTests
     Private Shared Function Journal(book As Excel.Workbook, row As Integer, col As Integer) As Object
         Return book.Names.Item("j_TRANSACTION_DATE").RefersToRange.Cells(row, col).Value
     End Function
 
     <Fact>
-    Public Sub Job01_StartShowsSplashThenLoginPanelInSavedPaletteWithBusinessName()
+    Public Sub StartShowsSplashThenLoginPanelInSavedPaletteWithBusinessName()
         MakeWorkbook.Maker.Write(WorkbookPath)
         Dim seen As New List(Of String)
         Dim watch As New Timer With {.Interval = 20}
@@ -31,7 +31,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job02_LogInOpensEntryScreenAndIsLogged()
+    Public Sub LogInOpensEntryScreenAndIsLogged()
         Dim f = Start()
         LogIn(f, "1", "2")
         Assert.True(Ctl(Of Panel)(f, "pnlOpening").Visible)
@@ -45,7 +45,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job03_CancelSavesProtectsAndCloses()
+    Public Sub CancelSavesProtectsAndCloses()
         Dim f = Start()
         Click(f, "cmdCancel")
         Assert.False(f.Visible)
@@ -56,7 +56,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job04_EntryLandsInJournalWithAccountsAndClasses()
+    Public Sub EntryLandsInJournalWithAccountsAndClasses()
         Dim f = Start()
         LogIn(f, "1", "1")
         Ctl(Of RadioButton)(f, "optSales").Checked = True
@@ -103,7 +103,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job05_OpeningBalanceIsOneSidedAtInitialisationDate()
+    Public Sub OpeningBalanceIsOneSidedAtInitialisationDate()
         Dim f = Start()
         LogIn(f, "1", "1")
         Key(f, "txtWhen", Keys.ShiftKey)
@@ -119,7 +119,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job06_ForeignCurrencyEntryStoresAmountTimesRate()
+    Public Sub ForeignCurrencyEntryStoresAmountTimesRate()
         Dim f = Start()
         LogIn(f, "1", "1")
         Ctl(Of RadioButton)(f, "optFinance").Checked = True
@@ -142,7 +142,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job07_SubAccountsAreAddedUsedAndRemoved()
+    Public Sub SubAccountsAreAddedUsedAndRemoved()
         Dim f = Start()
         LogIn(f, "1", "1")
         AddSubAccount(f, "optAssets", "Equipment", "Laptop")
@@ -178,7 +178,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job08_ClearEntryEmptiesTheFields()
+    Public Sub ClearEntryEmptiesTheFields()
         Dim f = Start()
         LogIn(f, "1", "1")
         ' An account typed into What, then one picked from its list.
@@ -201,7 +201,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job09_ListShowsTheEntitysEntriesAndSortsOnAColumn()
+    Public Sub ListShowsTheEntitysEntriesAndSortsOnAColumn()
         Dim f = Start()
         LogIn(f, "1", "1")
         For Each amount In {"30", "20"}
