@@ -372,18 +372,14 @@ Partial Public Class frmParent
     End Sub
 
     Private Sub txtWhen_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtWhen.KeyDown
-        Dim StartDate As DateTime = Now
-
         If e.KeyCode = System.Windows.Forms.Keys.ShiftKey Then
             With dtPicker
                 If .MinDate = AppNames.Item("InitialisationDate").RefersToRange.Value Then
                     .MaxDate = Now
                     If DatePart(DateInterval.Day, Now) > PREVIOUSMONTH_BACKPOST_CUTOFFDAY Then
-                        StartDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -1) + 1)
-                        .MinDate = StartDate
+                        .MinDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -1) + 1)
                     Else
-                        StartDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -2) + 1)
-                        .MinDate = StartDate
+                        .MinDate = DateTime.FromOADate(xlApp.WorksheetFunction.EoMonth(Now, -2) + 1)
                     End If
                     txtWhen.Text = FormatDateTime(Now, DateFormat.LongDate)
                 Else
